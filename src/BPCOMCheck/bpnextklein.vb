@@ -9,6 +9,32 @@ Module bpnextklein
     Public BPapp As BpNT.ApplicationClass = New BpNT.ApplicationClass
     Public BPIAutoStrings As BpNT.IAutoStrings
 
+    ''' <summary>
+    ''' The datasets the forms share: BPDataset is the check's Artikel table and, in the tables
+    ''' form, the chosen table; the others are opened by the tool forms.
+    ''' </summary>
+    Public BPDataset As BpNT.AutoDataSet
+    Public BPArtikel As BpNT.AutoDataSet
+    Public BPMandant As BpNT.AutoDataSet
+    Public BPMandant_ArtAP As BpNT.AutoDataSet
+    Public BPMandant_ArtAP_ArtAPs As BpNT.AutoDataSet
+    Public BPVorgangarten As BpNT.AutoDataSet
+    Public BPVorgangarchiv As BpNT.AutoDataSet
+    Public BPAdressen As BpNT.AutoDataSet
+    Public BPAnschriften As BpNT.AutoDataSet
+    Public BPAnsprechpartner As BpNT.AutoDataSet
+
+    ''' <summary>
+    ''' Filled by BPgetKundendaten.
+    ''' </summary>
+    Public Structure Kundendaten
+        Public Kundennummer As String
+        Public Firmenname As String
+        Public Postleitzahl As String
+        Public Version As String
+    End Structure
+    Public BPKundendaten As Kundendaten
+
     Public Declare Function SetWindowPos Lib "user32.dll" (ByVal hwnd As IntPtr, _
         ByVal hWndInsertAfter As Integer, _
         ByVal x As Integer, _

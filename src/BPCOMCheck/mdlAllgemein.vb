@@ -675,11 +675,11 @@ Zweiter_Versuch:
 
     Public Function LWVerbinden(Buchstabe As String, Sharename As String) As Boolean
 
-        Dim start As Double = Timer
+        Dim start As Double = Microsoft.VisualBasic.Timer
         ' Buchstabe is expected as "X:". Shell waits up to 3000 ms, and the loop below then polls
         ' every 100 ms for up to 3 s more until the drive root exists.
         Shell("net use " & Buchstabe & "  " & Sharename, AppWinStyle.MinimizedNoFocus, True, 3000)
-        Do While start + 3 > Timer
+        Do While start + 3 > Microsoft.VisualBasic.Timer
 
             If Directory.Exists(Buchstabe) = True Then
                 Exit Do
@@ -2139,8 +2139,8 @@ Fehler:
     ''' </summary>
     ''' <param name="Eingabestring"></param>
     ''' <returns></returns>
-    Public Function ConvertString2SecureString(Eingabestring As String) As Security.SecureString
-        ConvertString2SecureString = New Security.SecureString
+    Public Function ConvertString2SecureString(Eingabestring As String) As System.Security.SecureString
+        ConvertString2SecureString = New System.Security.SecureString
         For Each chr As Char In Eingabestring
             ConvertString2SecureString.AppendChar(chr)
         Next

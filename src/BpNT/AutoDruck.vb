@@ -293,6 +293,14 @@ Inherits IAutoBase
 
 		<System.Runtime.InteropServices.DispId(17)> _
 		Sub LoadMemo(<System.Runtime.InteropServices.[In](),System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal FileName As String)
+
+		'The description of the field, with its size.
+
+		ReadOnly Property FieldInfo() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> AutoFieldInfo
+
+		'An object to edit the field with, such as an IAutoRichText for EditTyp.etRichText.
+
+		Function GetEditObject(<System.Runtime.InteropServices.[In]()> ByVal Typ As EditTyp) As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> Object
 End interface
 
 ''' <summary>

@@ -147,6 +147,14 @@ Namespace BpNT
             Get
             End Get
         End Property
+        'Item
+        '*Eigenschaft* R
+        'Name
+        <DispId(0)> _
+        Public ReadOnly Overridable Property Item(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal Name As String) As <MarshalAs(UnmanagedType.Interface)> AutoDataSetInfo Implements AutoDataSetInfos.Item
+            Get
+            End Get
+        End Property
     End Class
     ''' <summary>
     ''' FindNextDoublette takes Land, Ort and Str but no PLZ, so its argument list is not the same
@@ -261,6 +269,14 @@ Namespace BpNT
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> _
           IEnumerator Implements IAutoFieldInfos.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
         End Function
+        'Item
+        '*Eigenschaft* R
+        'Name
+        <DispId(0)> _
+        Public ReadOnly Overridable Property Item(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal Name As String) As <MarshalAs(UnmanagedType.Interface)> AutoFieldInfo Implements AutoFieldInfos.Item
+            Get
+            End Get
+        End Property
     End Class
     ''' <summary>
     ''' This is enumerated like AutoFieldInfosClass. Count is read-only, and each read is a call
@@ -287,6 +303,21 @@ Namespace BpNT
         <TypeLibFunc(CShort(1))> _
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> IEnumerator Implements IAutoFields.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
         End Function
+        'Item
+        '*Eigenschaft* R
+        'Name
+        <DispId(0)> _
+        Public ReadOnly Overridable Property Item(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal Name As String) As <MarshalAs(UnmanagedType.Interface)> AutoField Implements AutoFields.Item
+            Get
+            End Get
+        End Property
+        'Fields
+        '*Eigenschaft* R
+        'Name
+        Public ReadOnly Overridable Property Fields(<[In](), MarshalAs(UnmanagedType.BStr)> ByVal Name As String) As <MarshalAs(UnmanagedType.Interface)> AutoField Implements AutoFields.Fields
+            Get
+            End Get
+        End Property
     End Class
     ''' <summary>
     ''' Select is bracketed because it is a Visual Basic keyword. IndexFields comes back as the

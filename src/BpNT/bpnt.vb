@@ -38,6 +38,12 @@ Namespace BpNT
       Get
       End Get
    End Property
+   <DispId(0)>
+   Public Overridable ReadOnly Property Item(<[In], MarshalAs(UnmanagedType.BStr)> Name As String) As <MarshalAs(UnmanagedType.Interface)> AutoIndex Implements AutoIndices.Item
+      <MethodImpl(MethodImplOptions.InternalCall), DispId(0)>
+      Get
+      End Get
+   End Property
 End Class
 
 '==============================================================================

@@ -55,6 +55,7 @@ Public Interface IAutoAppObject2
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), _
      System.Runtime.InteropServices.DispId(1)> _
     Shadows Function GetAppProcessId() As UInteger
+    Function GetAppVar(<System.Runtime.InteropServices.In()> ByVal Variable As AppVariablen) As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)> Object
 End Interface
 
 ''' <summary>

@@ -1,0 +1,42 @@
+Imports BPCOMCheck
+
+''' <summary>
+''' The start as a user sees it: the splash with the version, OK after the countdown, the main form
+''' with the last saved values, and closing the main form saves them and closes the splash.
+''' </summary>
+Public Class StartTests
+    Private Const Schluessel As String = "HKEY_CURRENT_USER\Software\Allerex\BPCOMCheck\"
+
+    <Fact>
+    Public Sub Splash_OK_oeffnet_Hauptform_und_Schliessen_speichert()
+        Microsoft.Win32.Registry.SetValue(Schluessel, "BPFIRMENNAME", "Testfirma")
+        Microsoft.Win32.Registry.SetValue(Schluessel, "BPANMELDENAME", "Anna")
+        Microsoft.Win32.Registry.SetValue(Schluessel, "BPMANDANT", "M1")
+        mdlAllgemein.Programmstart()
+        Assert.NotNull(mdlAllgemein.Protokoll)
+
+        Dim splash As FrmSplashscreen = My.MyProject.Forms.FrmSplashscreen
+        splash.Show()
+        Assert.StartsWith("V: ", splash.lblVersion.Text)
+        Assert.False(splash.cmdOK.Enabled)
+        Dim Ende As Date = Now.AddSeconds(20)
+        While Not splash.cmdOK.Enabled AndAlso Now < Ende
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Assert.Equal("OK", splash.cmdOK.Text)
+
+        splash.cmdOK.PerformClick()
+        Dim haupt As FrmHauptform = My.MyProject.Forms.FrmHauptform
+        Assert.True(haupt.Visible)
+        Assert.False(splash.Visible)
+        Assert.Equal("Testfirma", haupt.txtBPFirmenname.Text)
+        Assert.Equal("Anna", haupt.txtBPAnmeldename.Text)
+        Assert.Equal("M1", haupt.txtBPMandant.Text)
+
+        haupt.txtBPMandant.Text = "M2"
+        haupt.Close()
+        Assert.Equal("M2", Microsoft.Win32.Registry.GetValue(Schluessel, "BPMANDANT", ""))
+        Assert.True(splash.IsDisposed)
+    End Sub
+End Class
