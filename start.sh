@@ -3,7 +3,7 @@
 # output folder (under Xvfb when there is no display).
 set -euo pipefail
 cd "$(dirname "$0")"
-dotnet build src/App.vbproj -nologo -v q
+dotnet build src/App.vbproj -nologo -v q -clp:ErrorsOnly
 work=src/bin/Debug/net48
 bash stubs/install.sh "$work"
 cd "$work"

@@ -221,7 +221,7 @@ Friend NotInheritable Class Hostdaten
     Friend ReadOnly Mandanten As New List(Of String)
     Friend ReadOnly Tabellen As New List(Of Tabellenbeschreibung)
 
-    Private Shared ReadOnly Geladen As New Lazy(Of Hostdaten)(Function() New Hostdaten(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Hostdaten.xml")))
+    Private Shared ReadOnly Geladen As New Lazy(Of Hostdaten)(Function() New Hostdaten(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Hostdaten).Assembly.Location), "Hostdaten.xml")))
 
     Friend Shared ReadOnly Property Daten As Hostdaten
         Get

@@ -6,7 +6,7 @@
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 work=${1:-.}
-dotnet build "$here/Host/Host.vbproj" -nologo -v q
+dotnet build "$here/Host/Host.vbproj" -nologo -v q -clp:ErrorsOnly
 mono "$here/Host/bin/Debug/net48/Host.exe" /regserver
 pandoc=$(command -v pandoc)
 mkdir -p "$work/C:/temp"

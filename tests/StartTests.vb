@@ -14,6 +14,8 @@ Public Class StartTests
         Microsoft.Win32.Registry.SetValue(Schluessel, "BPMANDANT", "M1")
         mdlAllgemein.Programmstart()
         Assert.NotNull(mdlAllgemein.Protokoll)
+        My.MyProject.Forms.FrmHauptform = Nothing
+        My.MyProject.Forms.FrmSplashscreen = Nothing
 
         Dim splash As FrmSplashscreen = My.MyProject.Forms.FrmSplashscreen
         splash.Show()
