@@ -50,7 +50,7 @@ End Class
 ''' waiting on the message loop.
 ''' </summary>
 Friend Module Programm
-    Public Const Firma As String = "Musterfirma GmbH"
+    Public Const Firma As String = "Allerex Musterfirma GmbH"
 
     Public Function Hauptform() As FrmHauptform
         If mdlAllgemein.Protokoll Is Nothing Then mdlAllgemein.Programmstart()

@@ -14,7 +14,7 @@ Public Class PruefungTests
         Assert.Equal(Color.LightGreen, h.txtBPPruefung.BackColor)
         Assert.Equal(h.txtBPPruefung.Text, Clipboard.GetText())
         Assert.True(h.cmdTabellenundFelder.Enabled AndAlso h.cmdSpeedtest.Enabled AndAlso h.cmdAuslesen.Enabled AndAlso h.CmdHtml2RTFConvert.Enabled)
-        Assert.False(h.CmdAdrUmsMail.Visible)
+        Assert.True(h.CmdAdrUmsMail.Visible)
     End Sub
 
     <Fact>

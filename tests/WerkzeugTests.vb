@@ -36,6 +36,7 @@ Public Class WerkzeugTests
 
     <Fact>
     Public Sub Speedtest_anlegen_und_loeschen_hinterlaesst_nichts_und_laesst_sich_abbrechen()
+        Pruefen()
         Dim Vorher As Integer = Tabelle("Artikel").RecordCount
         Dim f As FrmBPSpeedtest = Speedtest(Function(x) x.CmdArtikelAnlegenundLoeschen, "SPB-", 200)
         Assert.Contains("200 Artikeldatensätze  angelegt und gelöscht: ", f.TxtAblauf.Text)

@@ -14,7 +14,7 @@ Public Class FrmAdressenUmsatzMail
     End Sub
 
     Private Sub FrmAdressenUmsatzMail_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        LblJahr.Text = Year(Now).ToString
+        TxtJahr.Text = Year(Now).ToString
         ComboVorgangarten.Items.Clear()
         bpnextklein.BPVorgangarten = bpnextklein.BPapp.DataSetInfos("Vorgangarten").CreateDataSet
         bpnextklein.BPVorgangarten.First
@@ -82,7 +82,45 @@ Public Class FrmAdressenUmsatzMail
             End If
         Next
         'Ende des langen Durchsuchens der Rechnungen. Nun haben wir eine Liste an Adressnummern in dieAdressenNummern
+
+        ' The address numbers that belong in the list in any case come on top.
+        For Each Nummer As String In TxtDieImmer.Text.Split(","c)
+            If Nummer.Trim <> "" Then dieAdressenNummern.Add(Nummer.Trim)
+        Next
+
+        ' One line per address number: the number, then the e-mail addresses of its Anschriften
+        ' and Ansprechpartner, separated by ";".
+        Dim Zeilen As New List(Of String)
+        For Each AdrNr As String In dieAdressenNummern
+            Dim Mailadressen As List(Of String) = EMailAdressen(bpnextklein.BPAnschriften, "AdrNrAnsNr", AdrNr)
+            Mailadressen.AddRange(EMailAdressen(bpnextklein.BPAnsprechpartner, "AdrNrAnsNrAspNr", AdrNr))
+            Zeilen.Add(AdrNr & ";" & String.Join(";", Mailadressen.Distinct()))
+        Next
+        IO.File.WriteAllLines(TxtZieldatei.Text, Zeilen)
+        MessageBox.Show("Fertig - " & Zeilen.Count.ToString & " Adressen wurden in die Datei " & TxtZieldatei.Text & " geschrieben.")
     End Sub
+
+    ''' <summary>
+    ''' The e-mail addresses of the records of one address number, limited by a range on the
+    ''' index that starts with ADRNR.
+    ''' </summary>
+    Private Function EMailAdressen(ByVal ds As BpNT.AutoDataSet, ByVal Indexname As String, ByVal AdrNr As String) As List(Of String)
+        EMailAdressen = New List(Of String)
+        ds.Indices(Indexname).Select()
+        ds.SetRangeStart()
+        ds.Fields("ADRNR").AsString = AdrNr
+        ds.KeyFieldCount = 1
+        ds.SetRangeEnd()
+        ds.Fields("ADRNR").AsString = AdrNr
+        ds.KeyFieldCount = 1
+        ds.ApplyRange()
+        ds.First()
+        While Not ds.Eof
+            If ds.Fields("EMail1").Text.Trim <> "" Then EMailAdressen.Add(ds.Fields("EMail1").Text.Trim)
+            ds.Next()
+        End While
+        ds.CancelRange()
+    End Function
 
 End Class
 End Namespace

@@ -88,6 +88,7 @@ Public Class FrmTabellenundFelder
             MessageBox.Show("Fehler beim Versuch auf das Dataset der Tabelle: " & Tabellenname & " zuzugreifen: " & ex.Message)
             Exit Sub
         End Try
+        BPDataset = DS
 
         PBarFortschritt.Minimum = 0
         PBarFortschritt.Maximum = DS.Fields.Count + 1
@@ -407,7 +408,8 @@ Public Class FrmTabellenundFelder
             ExportDSanzahl = IntegerNotDBNull(InputBox(Meldung, "Wieviel?", BPDataset.RecordCount.ToString), 0)
         End If
 
-        If ExportDSanzahl = 0 Then
+        ' 0 after the question means cancel; an empty table goes on to the message below.
+        If ExportDSanzahl = 0 AndAlso BPDataset.RecordCount > 0 Then
             Exit Sub
         End If
 
@@ -416,8 +418,9 @@ Public Class FrmTabellenundFelder
             ExportDSanzahl = BPDataset.RecordCount
         End If
 
+        ' The bar first counts the fields of the header, then the records below.
         PBarFortschritt.Minimum = 0
-        PBarFortschritt.Maximum = ExportDSanzahl + 1
+        PBarFortschritt.Maximum = BPDataset.Fields.Count + 1
         PBarFortschritt.Value = 0
         PBarFortschritt.Visible = True
 
