@@ -188,6 +188,7 @@ Friend Class Datenmenge
 
     Friend Sub Waehlen(ByVal Neu As Indexbeschreibung)
         Pruefen()
+        If Neu Is Index Then Exit Sub
         Index = Neu
         NeuSortieren()
     End Sub

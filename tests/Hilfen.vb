@@ -65,11 +65,11 @@ Friend Module Programm
     ''' <summary>
     ''' Fills the main form and clicks "Prüfen"; the answers go to the dialogs it opens.
     ''' </summary>
-    Public Function Pruefen(Optional ByVal Kennwort As String = "Geheim1", Optional ByVal Firmenname As String = Firma, Optional ByVal Antworten() As Object = Nothing) As FrmHauptform
+    Public Function Pruefen(Optional ByVal Kennwort As String = "Geheim1", Optional ByVal Mandant As String = "001", Optional ByVal Antworten() As Object = Nothing) As FrmHauptform
         Dim h As FrmHauptform = Hauptform()
         h.txtBPFirmenname.Enabled = True
-        h.txtBPFirmenname.Text = Firmenname
-        h.txtBPMandant.Text = "001"
+        h.txtBPFirmenname.Text = Firma
+        h.txtBPMandant.Text = Mandant
         h.txtBPAnmeldename.Text = "Admin"
         h.txtBPKennwort.Text = Kennwort
         Using d As New Dialoge(If(Antworten, New Object() {}))

@@ -38,3 +38,30 @@ Public Class PruefungTests
         Assert.False(h.txtBPFirmenname.Enabled)
     End Sub
 End Class
+
+''' <summary>
+''' The stages that end the check early, each with the report's reason.
+''' </summary>
+Public Class PruefungsabbruchTests
+    Private Const Dienst As String = "HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\DCOMLAUNCH"
+
+    <Fact>
+    Public Sub Gestoppter_DCOM_Dienst_beendet_die_Pruefung()
+        Microsoft.Win32.Registry.SetValue(Dienst, "Status", 1)
+        Try
+            Dim h As FrmHauptform = Pruefen()
+            Assert.EndsWith("die COM Verbindung kann nicht funktionieren - keine weitere Prüfung.", h.txtBPPruefung.Text)
+            Assert.Equal(Color.LightPink, h.txtBPPruefung.BackColor)
+        Finally
+            Microsoft.Win32.Registry.SetValue(Dienst, "Status", 4)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Unbekannter_Mandant_beendet_die_Pruefung_nach_der_Anmeldung()
+        Dim h As FrmHauptform = Pruefen(Mandant:="999")
+        Assert.Contains("* Die Anmeldung an büro+ mit den Benutzerdaten hat funktioniert.", h.txtBPPruefung.Text)
+        Assert.Contains("* Die Anmeldung an den Mandanten ist ungültig.", h.txtBPPruefung.Text)
+        Assert.False(h.cmdSpeedtest.Enabled)
+    End Sub
+End Class

@@ -36,6 +36,17 @@ Public Class StartTests
         Assert.Equal("Anna", haupt.txtBPAnmeldename.Text)
         Assert.Equal("M1", haupt.txtBPMandant.Text)
 
+        haupt.cmdHilfe.PerformClick()
+        Assert.True(haupt.RTFHilfe.Visible)
+        Assert.Contains("und Kleinschreibung", haupt.RTFHilfe.Text)
+        haupt.txtBPMandant.Focus()
+        Assert.False(haupt.RTFHilfe.Visible)
+
+        haupt.cmdInfo.PerformClick()
+        Assert.True(splash.Visible AndAlso splash.cmdOK.Enabled)
+        splash.cmdOK.PerformClick()
+        Assert.False(splash.Visible)
+
         haupt.txtBPMandant.Text = "M2"
         haupt.Close()
         Assert.Equal("M2", Microsoft.Win32.Registry.GetValue(Schluessel, "BPMANDANT", ""))

@@ -431,8 +431,10 @@ ExitSub:
         sbAbschnitttext.Append(" das Kennwort des entsprechendenBenutzers\par\par")
         sbAbschnitttext.Append("\b Bitte beachten Sie die Groß- und Kleinschreibung - die ist für ALLE Werte notwendig.\b0 \par\par\par")
         sbAbschnitttext.Append(" Mausklick im grünen Feld schließt die Hilfe")
-        RTFHilfe.Rtf = sbAbschnitttext.ToString
+        ' Shown before the text is set: Mono's RichTextBox throws while it lays out this text on
+        ' becoming visible.
         RTFHilfe.Visible = True
+        RTFHilfe.Rtf = sbAbschnitttext.ToString
     End Sub
 
     Private Sub RTFHilfe_Click(sender As Object, e As EventArgs) Handles RTFHilfe.Click
