@@ -13,17 +13,17 @@ Public Class ApplicationClass
     Private Mandant As String
 
     ''' <summary>
-    ''' Init("GetKundendaten", "", "", "") allows GetKundendaten and GetVersion only. Any other Init
-    ''' needs the firm name, user and password of the data file, compared with case; a licence key
-    ''' is never accepted.
+    ''' Init("GetKundendaten", "", "", "") allows GetKundendaten and GetVersion and keeps a logon.
+    ''' Any other Init logs off, then needs the firm name, user and password of the data file,
+    ''' compared with case; a licence key is never accepted.
     ''' </summary>
     Public Sub Init(ByVal Firma As String, ByVal Key As String, ByVal Benutzer As String, ByVal Kennwort As String) Implements IAutoApplication.Init
-        LogOff()
         Dim Daten As Hostdaten = Hostdaten.Daten
         If Firma = NurKundendaten AndAlso Key = "" AndAlso Benutzer = "" AndAlso Kennwort = "" Then
             KundendatenFrei = True
             Exit Sub
         End If
+        LogOff()
         If Key <> "" Then Throw New UnauthorizedAccessException("Der Lizenzschlüssel ist ungültig.")
         If Firma <> Daten.Firmenname Then Throw New UnauthorizedAccessException("Der Firmenname '" & Firma & "' ist nicht bekannt.")
         If Benutzer <> Daten.Benutzer OrElse Kennwort <> Daten.Kennwort Then Throw New UnauthorizedAccessException("Anmeldename oder Kennwort sind falsch.")
