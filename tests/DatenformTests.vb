@@ -67,7 +67,7 @@ Public Class DatenformTests
         Dim Artikel As BpNT.AutoDataSet = Tabelle("Artikel")
         Artikel.First()
         While Not Artikel.Eof
-            If Artikel.Fields("WSHOPKZ").AsBoolean Then Webshop += 1
+            If BooleanNotDBnull(Artikel.Fields("WSHOPKZ").Value) Then Webshop += 1
             Artikel.Next()
         End While
 
@@ -100,9 +100,10 @@ Public Class DatenformTests
         Dim f As FrmTabellenundFelder = TabellenUndFelder("Adressen")
         Assert.Equal(My.Computer.FileSystem.SpecialDirectories.Temp & "\Adressen.csv", f.TxtExportpfad.Text)
         f.TxtExportpfad.Text = Path.Combine(Path.GetTempPath(), "BPCOMCheck_Adressen.csv")
-        ' Opening the folder afterwards throws under Mono, which has no shell to start it with.
-        Dim Fehler As Exception = Record.Exception(Sub() f.CmdExportieren.PerformClick())
-        Assert.True(Fehler Is Nothing OrElse TypeOf Fehler Is ComponentModel.Win32Exception)
+        Using d As New Dialoge()
+            f.CmdExportieren.PerformClick()
+            Assert.Equal({"Fertig"}, d.Texte)
+        End Using
         Dim Zeilen() As String = File.ReadAllLines(f.TxtExportpfad.Text)
         Assert.Equal("ADRNR;NA1;EMail1", Zeilen(0))
         Assert.Equal("10001;Becker KG;info@becker.example", Zeilen(1))

@@ -154,7 +154,7 @@ Public Class FrmHTML2RTFConvert
 
     Private Sub LinkLabelPandoc_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) _
         Handles LinkLabelPandoc.LinkClicked
-        Process.Start(e.Link.LinkData.ToString)
+        Webshopadresse_im_Browser_Öffnen(e.Link.LinkData.ToString)
     End Sub
 End Class
 End Namespace

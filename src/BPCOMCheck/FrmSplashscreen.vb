@@ -21,7 +21,7 @@ Public Class FrmSplashscreen
         Timer.Start()
     End Sub
     Private Sub LinkLblAllerex_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLblAllerex.LinkClicked
-        System.Diagnostics.Process.Start("https://www.allerex.example")
+        Webshopadresse_im_Browser_Öffnen("https://www.allerex.example")
     End Sub
     Private Sub Timer_Tick(sender As Object, e As EventArgs) Handles Timer.Tick
         Zähler -= 1

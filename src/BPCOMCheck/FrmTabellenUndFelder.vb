@@ -537,10 +537,14 @@ Public Class FrmTabellenundFelder
 
             ' With shell execution, the default in .NET Framework, starting a folder path opens
             ' that folder in Explorer.
-            Process.Start(New ProcessStartInfo() With {
-                  .FileName = Path.GetDirectoryName(TxtExportpfad.Text),
-                  .WindowStyle = ProcessWindowStyle.Normal
-                })
+            Try
+                Process.Start(New ProcessStartInfo() With {
+                      .FileName = Path.GetDirectoryName(TxtExportpfad.Text),
+                      .WindowStyle = ProcessWindowStyle.Normal
+                    })
+            Catch ex As Exception
+
+            End Try
 
             LblAnzahl.Text = "Fertig"
 
