@@ -56,17 +56,9 @@ Public Class ApplicationClass
         Return Hostdaten.Daten.Version
     End Function
 
-    ''' <summary>
-    ''' The clients of the firm, as a table with the field MandNr.
-    ''' </summary>
     Public ReadOnly Property MandList As AutoDataSet Implements IAutoApplication.MandList
         Get
-            Pruefen(Angemeldet)
-            Dim Liste As New Tabellenbeschreibung(<Tabelle Name="Mandanten"><Feld Name="MandNr" Typ="String" Groesse="10"/><Index Name="Nr" Felder="MandNr"/></Tabelle>)
-            For Each Nr As String In Hostdaten.Daten.Mandanten
-                Liste.Daten.Liste.Add(Liste.SatzLesen(<Satz MandNr=<%= Nr %>/>))
-            Next
-            Return Liste.CreateDataSet()
+            Throw New NotImplementedException()
         End Get
     End Property
 

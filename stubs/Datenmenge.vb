@@ -180,12 +180,6 @@ Friend Class Datenmenge
         End Get
     End Property
 
-    Friend ReadOnly Property GewaehlterIndex As Indexbeschreibung
-        Get
-            Return Index
-        End Get
-    End Property
-
     Friend Sub Waehlen(ByVal Neu As Indexbeschreibung)
         Pruefen()
         If Neu Is Index Then Exit Sub
@@ -500,39 +494,39 @@ Friend Class Feld
 
     Public Property AsBoolean As Boolean Implements IAutoField.AsBoolean
         Get
-            Return Convert.ToBoolean(If(Menge.Lesen(Beschreibung), False), CultureInfo.CurrentCulture)
+            Throw New NotImplementedException()
         End Get
         Set(ByVal value As Boolean)
-            Menge.Schreiben(Beschreibung, value)
+            Throw New NotImplementedException()
         End Set
     End Property
 
     Public Property AsFloat As Double Implements IAutoField.AsFloat
         Get
-            Return Convert.ToDouble(If(Menge.Lesen(Beschreibung), 0.0), CultureInfo.CurrentCulture)
+            Throw New NotImplementedException()
         End Get
         Set(ByVal value As Double)
-            Menge.Schreiben(Beschreibung, value)
+            Throw New NotImplementedException()
         End Set
     End Property
 
     Public Property AsCurrency As Decimal Implements IAutoField.AsCurrency
         Get
-            Return Convert.ToDecimal(If(Menge.Lesen(Beschreibung), 0D), CultureInfo.CurrentCulture)
+            Throw New NotImplementedException()
         End Get
         Set(ByVal value As Decimal)
-            Menge.Schreiben(Beschreibung, value)
+            Throw New NotImplementedException()
         End Set
     End Property
 
     Public ReadOnly Property IsNull As Boolean Implements IAutoField.IsNull
         Get
-            Return Menge.Lesen(Beschreibung) Is Nothing
+            Throw New NotImplementedException()
         End Get
     End Property
 
     Public Sub Clear() Implements IAutoField.Clear
-        Menge.Schreiben(Beschreibung, Nothing)
+        Throw New NotImplementedException()
     End Sub
 
     ''' <summary>
@@ -632,7 +626,7 @@ Friend Class IndexObjekt
     End Property
     Public ReadOnly Property IndexFields As AutoIndexFields Implements IAutoIndex.IndexFields
         Get
-            Return New Indexfeldliste(Beschreibung.Felder.Select(Function(f) New Feld(Menge, f)).ToList)
+            Throw New NotImplementedException()
         End Get
     End Property
 
@@ -665,7 +659,7 @@ Friend Class Indexliste
     End Property
     Public ReadOnly Property Current As AutoIndex Implements IAutoIndices.Current
         Get
-            Return If(Menge.GewaehlterIndex Is Nothing, Nothing, New IndexObjekt(Menge, Menge.GewaehlterIndex))
+            Throw New NotImplementedException()
         End Get
     End Property
     Public ReadOnly Property Count As Integer Implements IAutoIndices.Count
@@ -675,25 +669,6 @@ Friend Class Indexliste
     End Property
     Public Function GetEnumerator() As IEnumerator Implements IAutoIndices.GetEnumerator, IEnumerable.GetEnumerator
         Return Menge.Beschreibung.Indizes.Select(Function(i) New IndexObjekt(Menge, i)).GetEnumerator()
-    End Function
-End Class
-
-Friend Class Indexfeldliste
-    Implements AutoIndexFields
-
-    Private ReadOnly Felder As List(Of Feld)
-
-    Friend Sub New(ByVal Liste As List(Of Feld))
-        Felder = Liste
-    End Sub
-
-    Public ReadOnly Property Count As Integer Implements IAutoIndexFields.Count
-        Get
-            Return Felder.Count
-        End Get
-    End Property
-    Public Function GetEnumerator() As IEnumerator Implements IAutoIndexFields.GetEnumerator, IEnumerable.GetEnumerator
-        Return Felder.GetEnumerator()
     End Function
 End Class
 

@@ -62,8 +62,6 @@ Friend Class Feldbeschreibung
                 Return Convert.ToBoolean(Wert, Kultur)
             Case "DATE"
                 Return Convert.ToDateTime(Wert, Kultur).Date
-            Case "DATETIME"
-                Return Convert.ToDateTime(Wert, Kultur)
             Case Else
                 If TypeOf Wert Is Date Then Return CDate(Wert).ToString(Kultur)
                 Return Convert.ToString(Wert, Kultur)
