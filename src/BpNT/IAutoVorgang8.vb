@@ -12,6 +12,10 @@ Public Interface IAutoVorgang8
     Inherits IAutoVorgang7
 
 #Region "Own"
+    ' Properties:
+    <DispId(1000)> ReadOnly Property Application() As <MarshalAs(UnmanagedType.Interface)> IAutoApplication
+    <DispId(1001)> ReadOnly Property Parent() As <MarshalAs(UnmanagedType.Interface)> IAutoBase
+
     ' Methods:
     <MethodImpl(MethodImplOptions.InternalCall), DispId(1)> Sub Append(<[In]> ByVal VorgangsArt As Integer, <[In], MarshalAs(UnmanagedType.BStr)> ByVal AdressNr As String)
     <MethodImpl(MethodImplOptions.InternalCall), DispId(3)> Sub Post()
