@@ -34,6 +34,7 @@ Public Interface IAutoVorgang8
     <MethodImpl(MethodImplOptions.InternalCall), DispId(504)> Sub CalculatePreis()
     <MethodImpl(MethodImplOptions.InternalCall), DispId(601)> Sub CalculateFracht()
     <MethodImpl(MethodImplOptions.InternalCall), DispId(701)> Function BucheLagerplatzbewegungsvorschlag(<[In]> ByVal Erzeugen As Boolean) As Boolean
+    <DispId(901)> Property DoCalculateOnPost() As Boolean
     ''' <summary>
     ''' BelegNr is sent as a BSTR and NewVogArt as a 32-bit integer; the BSTR result comes back as a
     ''' String.
