@@ -114,19 +114,46 @@ Inherits IAutoDruckLayout2
 End interface
 
 ''' <summary>
-''' Only Delete is declared here, under the same DispId 202 as in the base interfaces, so a
-''' late-bound Delete reaches the same member whichever layout interface is held. The GUID is what a
-''' cast asks for. If the server object does not support this version, the cast raises
-''' InvalidCastException.
+''' The members of IAutoDruckLayout3 are declared again in their order, so each keeps its vtable
+''' slot. Delete has the same DispId 202 as in the base interfaces, so a late-bound Delete reaches
+''' the same member whichever layout interface is held. The GUID is what a cast asks for. If the
+''' server object does not support this version, the cast raises InvalidCastException.
 ''' </summary>
 <System.Runtime.InteropServices.ComImportAttribute(),System.Runtime.InteropServices.Guid("163A2357-DFEB-488E-989B-68E3254F9B7E"),System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable Or System.Runtime.InteropServices.TypeLibTypeFlags.FDual),System.Runtime.InteropServices.ComVisible(True)> _
 Public Interface IAutoDruckLayout4
 Inherits IAutoDruckLayout3
 
+		'The Application object.
+
+		<System.Runtime.InteropServices.DispId(1000)> _
+		ReadOnly Property Application() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> IAutoApplication
+
+		'Parent of the object.
+
+		<System.Runtime.InteropServices.DispId(1001)> _
+		ReadOnly Property Parent() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> IAutoBase
+
 		'Deletes this object.
 
 		<System.Runtime.InteropServices.DispId(202)> _
 		Sub Delete()
+
+		'The name of the object.
+
+		<System.Runtime.InteropServices.DispId(203)> _
+		ReadOnly Property Name() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+
+		'The HWND of the window that is responsible for printing this layout. This HWND can be used to show and bring-to-front the window. 
+		'The HWND will be gone after finishing (maybe even failed) of the print preview. 
+		'NOTE: Using of this property is for experts only, in most cases you don't need it. Warning: do not modify the HWND or the window.
+
+		<System.Runtime.InteropServices.DispId(301)> _
+		ReadOnly Property PrintingHWND() As UInt32
+
+		'PrinterName
+
+		<System.Runtime.InteropServices.DispId(403)> _
+		WriteOnly Property PrinterName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
 End interface
 
 ''' <summary>
