@@ -336,7 +336,7 @@ Public Interface IAutoVorgang3
     Function PossibleStorno() As <MarshalAs(UnmanagedType.BStr)> String
 
     <DispIdAttribute(404)>
-    Function PossibleStornoStrings() As <MarshalAs(UnmanagedType.BStr)> String
+    Function PossibleStornoStrings() As <MarshalAs(UnmanagedType.Interface)> BpNT.IAutoStrings
 
     #End Region
 
