@@ -23,7 +23,7 @@ Public Interface IAutoVorgang6
     <MethodImpl(MethodImplOptions.InternalCall), DispId(401)> Function Buchen() As Boolean
     <MethodImpl(MethodImplOptions.InternalCall), DispId(402)> Function Stornieren(<[In]> ByVal Archiv As Boolean, <[In]> ByVal Gutschrift As Boolean, <[In]> ByVal GutschriftArt As Integer) As Boolean
     <MethodImpl(MethodImplOptions.InternalCall), DispId(403)> Function PossibleStorno() As <MarshalAs(UnmanagedType.BStr)> String
-    <MethodImpl(MethodImplOptions.InternalCall), DispId(404)> Function PossibleStornoStrings() As <MarshalAs(UnmanagedType.BStr)> String
+    <MethodImpl(MethodImplOptions.InternalCall), DispId(404)> Function PossibleStornoStrings() As <MarshalAs(UnmanagedType.Interface)> IAutoStrings
     ''' <summary>
     ''' DispIds are the same in every version, so a late-bound call reaches the same member
     ''' whichever interface the object was obtained through.

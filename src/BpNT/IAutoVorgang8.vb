@@ -27,7 +27,7 @@ Public Interface IAutoVorgang8
     ''' </summary>
     <MethodImpl(MethodImplOptions.InternalCall), DispId(402)> Function Stornieren(<[In]> ByVal Archiv As Boolean, <[In]> ByVal Gutschrift As Boolean, <[In]> ByVal GutschriftArt As Integer) As Boolean
     <MethodImpl(MethodImplOptions.InternalCall), DispId(403)> Function PossibleStorno() As <MarshalAs(UnmanagedType.BStr)> String
-    <MethodImpl(MethodImplOptions.InternalCall), DispId(404)> Function PossibleStornoStrings() As <MarshalAs(UnmanagedType.BStr)> String
+    <MethodImpl(MethodImplOptions.InternalCall), DispId(404)> Function PossibleStornoStrings() As <MarshalAs(UnmanagedType.Interface)> IAutoStrings
     <MethodImpl(MethodImplOptions.InternalCall), DispId(501)> Sub CalculateRabatt()
     <MethodImpl(MethodImplOptions.InternalCall), DispId(502)> Sub CalculateSteuer()
     <MethodImpl(MethodImplOptions.InternalCall), DispId(503)> Sub CalculateWaehrung()
