@@ -8,7 +8,7 @@ Namespace BpNT
 
 ''' <summary>
 ''' One field of a table: its name, caption (Info), type name ("String", "Integer", "Boolean",
-''' "Date", "Float", "Memo", "AutoInc") and size.
+''' "Date", "Float", "Single", "Memo", "AutoInc") and size.
 ''' </summary>
 Friend Class Feldbeschreibung
     Implements AutoFieldInfo
@@ -57,6 +57,8 @@ Friend Class Feldbeschreibung
                 Return Convert.ToInt32(Wert, Kultur)
             Case "FLOAT"
                 Return Convert.ToDouble(Wert, Kultur)
+            Case "SINGLE"
+                Return Convert.ToSingle(Wert, Kultur)
             Case "BOOLEAN"
                 If TypeOf Wert Is String Then Return Boolean.Parse(CStr(Wert).Trim)
                 Return Convert.ToBoolean(Wert, Kultur)

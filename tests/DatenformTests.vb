@@ -57,6 +57,22 @@ Public Class DatenformTests
             Assert.Equal("Sonstiges", Kategorien.Fields("Bez").Text)
             Kategorien.Next()
         End While
+
+        ' A click on a field of another type switches to that type's input at once.
+        f.ComboBPTabellen.SelectedItem = "Artikel - Artikel"
+        f.DGVBPFelder.CurrentCell = f.DGVBPFelder.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "WSHOPKZ").Cells(0)
+        Assert.Equal("WSHOPKZ", f.LblWert.Text)
+        Assert.True(f.ChkWertBoolean.Enabled AndAlso Not f.TxtWertString.Enabled)
+        f.ChkWertBoolean.Checked = True
+        Using d As New Dialoge(DialogResult.Yes)
+            f.CmdErsetzen.PerformClick()
+        End Using
+        Dim Artikel As BpNT.AutoDataSet = Tabelle("Artikel")
+        Artikel.First()
+        While Not Artikel.Eof
+            Assert.True(BooleanNotDBnull(Artikel.Fields("WSHOPKZ").Value))
+            Artikel.Next()
+        End While
     End Sub
 
     <Fact>
@@ -89,6 +105,10 @@ Public Class DatenformTests
             f.CmdFilter.PerformClick()
             Assert.Equal("Der erkannte Feldtyp ist: INTEGER nach diesem kann nicht gefiltert werden.", d.Texte.Last)
         End Using
+        Using d As New Dialoge("Nr", "ARTNUMMER")
+            f.CmdFilter.PerformClick()
+            Assert.StartsWith("Der Feldname: ARTNUMMER kann nicht gefunden werden.", d.Texte.Last)
+        End Using
 
         f.CmdFilterAusschalten.PerformClick()
         Assert.False(bpnextklein.BPDataset.IsRanged)
@@ -108,6 +128,12 @@ Public Class DatenformTests
         Assert.Equal("ADRNR;NA1;EMail1", Zeilen(0))
         Assert.Equal("10001;Becker KG;info@becker.example", Zeilen(1))
         Assert.Equal(4, Zeilen.Length)
+
+        f.ComboBPTabellen.SelectedItem = "ArtikelLieferanten - Artikellieferanten"
+        Using d As New Dialoge()
+            f.CmdExportieren.PerformClick()
+        End Using
+        Assert.EndsWith(";" & CStr(2.5), File.ReadAllLines(f.TxtExportpfad.Text)(1))
 
         f.ComboBPTabellen.SelectedItem = "Textbausteine - Textbausteine"
         Assert.Equal("<KEINE DATEN GEFUNDEN>", f.TxtWert.Text)
@@ -147,5 +173,12 @@ Public Class DatenformTests
         Assert.Equal({"10003;post@weber.example;jan@weber.example"}, AdressenUmsatzMail("2025", "4", ""))
         Assert.Equal({"10003;post@weber.example;jan@weber.example"}, AdressenUmsatzMail("2026", "1", ""))
         Assert.Empty(AdressenUmsatzMail("2026", "2", ""))
+
+        My.MyProject.Forms.FrmAdressenUmsatzMail = Nothing
+        Pruefen().CmdAdrUmsMail.PerformClick()
+        Using d As New Dialoge()
+            My.MyProject.Forms.FrmAdressenUmsatzMail.CmdStart.PerformClick()
+            Assert.Equal({"Bitte zuerst eine Vorgangsart auswählen."}, d.Texte)
+        End Using
     End Sub
 End Class

@@ -38,7 +38,11 @@ Public Class FrmAdressenUmsatzMail
         Dim AnzTage As Integer = CultureInfo.CurrentCulture.Calendar.GetDaysInYear(TxtJahr.Text.Trim)
         Dim RechnungsArt As String
 
-        ' With nothing selected InStr returns 0, and Left then gets a length of -1 and throws.
+        ' With nothing selected there is no "-" to cut at, so the run stops with a message.
+        If InStr(ComboVorgangarten.Text, "-") = 0 Then
+            MessageBox.Show("Bitte zuerst eine Vorgangsart auswählen.")
+            Exit Sub
+        End If
         RechnungsArt = Microsoft.VisualBasic.Left(ComboVorgangarten.Text, InStr(ComboVorgangarten.Text, "-") - 1).Trim
 
         ' A HashSet keeps each address number once, however many documents an address has on any

@@ -224,45 +224,10 @@ Public Class FrmTabellenundFelder
 
     Private Sub DGVBPFelder_RowEnter(sender As Object, e As DataGridViewCellEventArgs)
 
-        Dim Name As String = DGVBPFelder.SelectedRows(0).Cells(0).Value
-        Dim Info As String = DGVBPFelder.SelectedRows(0).Cells(1).Value
-        Dim Felddat As String = DGVBPFelder.SelectedRows(0).Cells(2).Value
-
-        Dim RTFText As New System.Text.StringBuilder
-
-        RTFText.Append("{\rtf1\ansi ")
-        RTFText.Append("Wenn Sie auf 'ersetzen' klicken werden in der Tabelle ")
-        RTFText.Append("\b \par ")
-        RTFText.Append(ComboBPTabellen.Text)
-        RTFText.Append("\b0 \par ")
-        RTFText.Append("in dem Feld: \par ")
-        RTFText.Append("\b ")
-        RTFText.Append(Name & " (" & Info & ")")
-        RTFText.Append("\b0 \par ")
-
-        If TxtWertString.Enabled = True Then
-            RTFText.Append("in allen Datensätzen der Wert geschrieben:\par ")
-            RTFText.Append(TxtWertString.Text)
-        End If
-        If DtpWertDatum.Enabled = True Then
-            RTFText.Append("in allen Datensätzen das Datum geschrieben:\par ")
-            RTFText.Append(DtpWertDatum.Value.ToString)
-        End If
-        If ChkWertBoolean.Enabled = True Then
-            RTFText.Append("in allen Datensätzen der Wert geschrieben:\par ")
-            If ChkWertBoolean.Checked Then
-                RTFText.Append("ist gesetzt")
-            Else
-                RTFText.Append("ist nicht gesetzt")
-            End If
-        End If
-
-        RTFText.Append("}")
-
-        RTFHinweis.Rtf = RTFText.ToString
-        RTFHinweis.Visible = True
-
-        Refresh()
+        ' The entered row is read from the event: the selection still holds the previous row here.
+        Dim Name As String = DGVBPFelder.Rows(e.RowIndex).Cells(0).Value
+        Dim Info As String = DGVBPFelder.Rows(e.RowIndex).Cells(1).Value
+        Dim Felddat As String = DGVBPFelder.Rows(e.RowIndex).Cells(2).Value
 
         ' Felddat is the upper-cased type from the grid's third column, so these cases must stay
         ' upper case. Exactly one of the three inputs is left enabled, and CmdErsetzen_Click
@@ -304,6 +269,42 @@ Public Class FrmTabellenundFelder
 
         End Select
 
+        Dim RTFText As New System.Text.StringBuilder
+
+        RTFText.Append("{\rtf1\ansi ")
+        RTFText.Append("Wenn Sie auf 'ersetzen' klicken werden in der Tabelle ")
+        RTFText.Append("\b \par ")
+        RTFText.Append(ComboBPTabellen.Text)
+        RTFText.Append("\b0 \par ")
+        RTFText.Append("in dem Feld: \par ")
+        RTFText.Append("\b ")
+        RTFText.Append(Name & " (" & Info & ")")
+        RTFText.Append("\b0 \par ")
+
+        If TxtWertString.Enabled = True Then
+            RTFText.Append("in allen Datensätzen der Wert geschrieben:\par ")
+            RTFText.Append(TxtWertString.Text.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}"))
+        End If
+        If DtpWertDatum.Enabled = True Then
+            RTFText.Append("in allen Datensätzen das Datum geschrieben:\par ")
+            RTFText.Append(DtpWertDatum.Value.ToString)
+        End If
+        If ChkWertBoolean.Enabled = True Then
+            RTFText.Append("in allen Datensätzen der Wert geschrieben:\par ")
+            If ChkWertBoolean.Checked Then
+                RTFText.Append("ist gesetzt")
+            Else
+                RTFText.Append("ist nicht gesetzt")
+            End If
+        End If
+
+        RTFText.Append("}")
+
+        RTFHinweis.Rtf = RTFText.ToString
+        RTFHinweis.Visible = True
+
+        Refresh()
+
     End Sub
 
     Private Sub CmdErsetzen_Click(sender As Object, e As EventArgs) Handles CmdErsetzen.Click
@@ -325,7 +326,7 @@ Public Class FrmTabellenundFelder
             Try
                 BPDataset = BPapp.DataSetInfos(Tabellenname).CreateDataSet
             Catch ex As Exception
-
+                MessageBox.Show("Es gab einen Fehler beim Versuch die Büro+ Datenbanktabelle: " & Tabellenname & " zu initialisieren - hier kann nicht fortgesetzt werden." & vbCrLf & ex.Message)
                 Exit Sub
             End Try
 
@@ -335,11 +336,12 @@ Public Class FrmTabellenundFelder
             PBarFortschritt.Visible = True
 
             Cursor.Current = Cursors.WaitCursor
+            Dim Fehlerzahl As Integer = 0
             BPDataset.First()
             While Not BPDataset.Eof
 
-                ' A record that fails Edit or Post keeps its old value. Next is still called, so
-                ' one bad record cannot stall the loop.
+                ' A record that fails Edit or Post keeps its old value and is counted. Next is still
+                ' called, so one bad record cannot stall the loop.
                 Try
                     BPDataset.Edit()
                     If TxtWertString.Enabled Then
@@ -353,7 +355,7 @@ Public Class FrmTabellenundFelder
                     End If
                     BPDataset.Post()
                 Catch ex As Exception
-
+                    Fehlerzahl += 1
                 End Try
 
                 BPDataset.Next()
@@ -361,6 +363,9 @@ Public Class FrmTabellenundFelder
             End While
 
             PBarFortschritt.Visible = False
+            If Fehlerzahl > 0 Then
+                MessageBox.Show(Fehlerzahl.ToString & " Datensätze konnten nicht geändert werden und behalten ihren alten Wert.")
+            End If
 
         End If
 
@@ -452,10 +457,10 @@ Public Class FrmTabellenundFelder
                 Case "DATE", "DATETIME", "TIME"
                     ZielSpalte = New DataColumn(DBKopfdaten.Name, GetType(Date))
                     DurchgangOK = True
-                Case "DOUBLE"
+                Case "DOUBLE", "SINGLE"
                     ZielSpalte = New DataColumn(DBKopfdaten.Name, GetType(Double))
                     DurchgangOK = True
-                Case "INTEGER", "BYTE", "SMALLINT", "SINGLE"
+                Case "INTEGER", "BYTE", "SMALLINT"
                     ZielSpalte = New DataColumn(DBKopfdaten.Name, GetType(Integer))
                     DurchgangOK = True
                 Case Else
@@ -504,9 +509,9 @@ Public Class FrmTabellenundFelder
                         ZielZeile(DBKopfdaten.Name) = BooleanNotDBnull(BPDataset.Fields(DBKopfdaten.Name).Value, False)
                     Case "DATE", "DATETIME", "TIME"
                         ZielZeile(DBKopfdaten.Name) = DateNOTDBNull(BPDataset.Fields(DBKopfdaten.Name).Value, #1/1/1900#)
-                    Case "DOUBLE"
+                    Case "DOUBLE", "SINGLE"
                         ZielZeile(DBKopfdaten.Name) = DoubleNOTDBNull(BPDataset.Fields(DBKopfdaten.Name).Value, 0)
-                    Case "INTEGER", "BYTE", "SMALLINT", "SINGLE"
+                    Case "INTEGER", "BYTE", "SMALLINT"
                         ZielZeile(DBKopfdaten.Name) = IntegerNotDBNull(BPDataset.Fields(DBKopfdaten.Name).Value, 0)
                     Case Else
                         'Alles andere als String anbinden:
@@ -561,7 +566,7 @@ Public Class FrmTabellenundFelder
         Dlg.DefaultExt = "csv"
 
         If File.Exists(TxtExportpfad.Text) Then
-            Dlg.InitialDirectory = TxtExportpfad.Text
+            Dlg.InitialDirectory = Path.GetDirectoryName(TxtExportpfad.Text)
         Else
             Try
                 Dlg.InitialDirectory = Strings.Left(TxtExportpfad.Text, InStrRev(TxtExportpfad.Text, "\"))
@@ -646,11 +651,12 @@ Public Class FrmTabellenundFelder
 
         Dim WertString As String
 
-        If DGVBPFelder.SelectedRows.Count = 0 Then
+        ' The current row is already the new one here, the selection not yet.
+        If DGVBPFelder.CurrentRow Is Nothing Then
             Exit Sub
         End If
 
-        WertString = DGVBPFelder.SelectedRows(0).Cells(0).Value
+        WertString = DGVBPFelder.CurrentRow.Cells(0).Value
 
         Try
             ' LblWert keeps the selected field name, and the paging buttons read the value of this
@@ -684,7 +690,12 @@ Public Class FrmTabellenundFelder
 
                 If Feldnamesuche <> "" Then
                     Feldnamesuche = Feldnamesuche.Trim
-                    Feldtyp = BPDataset.Fields(Feldnamesuche).FieldType.Trim.ToUpper
+                    Try
+                        Feldtyp = BPDataset.Fields(Feldnamesuche).FieldType.Trim.ToUpper
+                    Catch ex As Exception
+                        MessageBox.Show("Der Feldname: " & Feldnamesuche & " kann nicht gefunden werden." & vbCrLf & ex.Message)
+                        Exit Sub
+                    End Try
 
                     If Feldtyp = "BOOLEAN" Then
 
