@@ -52,4 +52,22 @@ Public Class StartTests
         Assert.Equal("M2", Microsoft.Win32.Registry.GetValue(Schluessel, "BPMANDANT", ""))
         Assert.True(splash.IsDisposed)
     End Sub
+
+    <Fact>
+    Public Sub Ein_Protokoll_ohne_Datei_ueberspringt_Eintraege_und_mailt_Ausnahmefehler()
+        If mdlAllgemein.Protokoll Is Nothing Then mdlAllgemein.Programmstart()
+        Dim OhneDatei As New Protokolldatei("")
+        Protokollfunktion = True
+        OhneDatei.WriteEntry("Eintrag")
+        OhneDatei.WriteEntryProcedure("Eintrag")
+        SMTPProtokollParameter.SMTPServer = "localhost"
+        SMTPProtokollParameter.SMTPPort = 9
+        SMTPProtokollParameter.EmailNotice_Hard_Error = True
+        Try
+            OhneDatei.WriteErrorEntry("Testfehler")
+        Finally
+            SMTPProtokollParameter.EmailNotice_Hard_Error = False
+        End Try
+        Assert.Contains("Ausnahmefehler - Protokoll Emailversand", WerkzeugTests.Protokolltext())
+    End Sub
 End Class

@@ -46,7 +46,7 @@ Public Class Protokolldatei
 
         If Not Protokollfunktion Then Exit Sub
 
-        If IsNothing(ProtokollStreamWriter.BaseStream) Then Exit Sub
+        If IsNothing(ProtokollStreamWriter) OrElse IsNothing(ProtokollStreamWriter.BaseStream) Then Exit Sub
 
         'Protokollstufe = 999, wenn keine Protokollstufe übergeben wurde, weil die Protokollkiste nicht befüllt wurde.
         If Not (Protokollstufe = 999 Or Protokollstufe = 987) AndAlso (Protokollstufe = 0 OrElse Protokollstufe > Protokoll_Protokollierstufe) Then Exit Sub
@@ -87,7 +87,7 @@ Public Class Protokolldatei
 
         If Not Protokollfunktion Then Exit Sub
 
-        If IsNothing(ProtokollStreamWriter.BaseStream) Then Exit Sub
+        If IsNothing(ProtokollStreamWriter) OrElse IsNothing(ProtokollStreamWriter.BaseStream) Then Exit Sub
 
         If IsDBNull(message) OrElse IsNothing(message) Then
             message = ""
@@ -120,16 +120,16 @@ Public Class Protokolldatei
 
     ''' <summary>
     ''' Written regardless of level and never deduplicated. The mail is sent even when
-    ''' Protokollfunktion is off.
+    ''' Protokollfunktion is off or the log was built without a file.
     ''' </summary>
     Public Sub WriteErrorEntry(ByVal message As String)
 
-        If IsNothing(ProtokollStreamWriter.BaseStream) Then Exit Sub
+        If Not IsNothing(ProtokollStreamWriter) AndAlso IsNothing(ProtokollStreamWriter.BaseStream) Then Exit Sub
 
         message = message.Replace(vbNewLine, vbNewLine & Space(22))
         message = Now.ToString & " - !!! AUSNAHMEFEHLER - " & GetCallingProcedure() & ":" & message
 
-        If Protokollfunktion Then
+        If Protokollfunktion AndAlso Not IsNothing(ProtokollStreamWriter) Then
 
             Try
                 ProtokollStreamWriter.WriteLine(message)
