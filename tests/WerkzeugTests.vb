@@ -29,6 +29,10 @@ Public Class WerkzeugTests
         Assert.Equal("SPA-249", Artikel.Fields("BEZ1").Text)
         Assert.False(Suchen(Artikel, "Nr", "ARTNR", "SPA-250"))
 
+        ' The numbers exist now, so a second run creates nothing and says so.
+        f = Speedtest(Function(x) x.CmdArtikelAnlegen, "SPA-", 250)
+        Assert.StartsWith("BPSpeedtest beendet." & vbCrLf & "0 Artikeldatensätze  angelegt: ", f.TxtAblauf.Text)
+
         f = Speedtest(Function(x) x.CmdArtikelLoeschen, "SPA-", 250)
         Assert.Contains("250 Artikeldatensätze  gelöscht: ", f.TxtAblauf.Text)
         Assert.False(Suchen(Tabelle("Artikel"), "Nr", "ARTNR", "SPA-0"))

@@ -46,6 +46,9 @@ Public Class FrmBPSpeedtest
         Dim DatensatzAnzahl As Integer = CInt(Argumente(3))
         Dim AnlegenZeit As Long
         Dim LoeschenZeit As Long
+        ' Only records that were really written or deleted are counted in the messages.
+        Dim Angelegt As Integer = 0
+        Dim Geloescht As Integer = 0
 
         Dim SPDTSTSW As New Stopwatch
 
@@ -58,7 +61,8 @@ Public Class FrmBPSpeedtest
         Catch ex As Exception
             Meldung = "Fehler beim Versuch die Tabelle Artikel zu initialisieren." & vbCrLf
             Meldung &= ex.Message
-            MsgBox(Meldung, MsgBoxStyle.Critical, "Fehler beim Zugriff auf " & BPProgrammversion)
+            ' The run ends here; RunWorkerCompleted shows the message on the form's thread.
+            Throw New Exception(Meldung, ex)
         End Try
 
         If BPArtikel.IsRanged() Then
@@ -81,6 +85,7 @@ Public Class FrmBPSpeedtest
                     BPArtikel.Fields("ARTNR").Text = BPArtNr
                     BPArtikel.Fields("BEZ1").Text = BPArtNr
                     BPArtikel.Post()
+                    Angelegt += 1
                 Catch ex As Exception
                 End Try
                 Zaehler += 1
@@ -97,7 +102,7 @@ Public Class FrmBPSpeedtest
             Next
             ' The measured time includes the progress reporting done inside the loop.
             AnlegenZeit = SPDTSTSW.ElapsedMilliseconds
-            Meldung = DatensatzAnzahl.ToString & " Artikeldatensätze angelegt: " & AnlegenZeit.ToString & " ms"
+            Meldung = Angelegt.ToString & " Artikeldatensätze angelegt: " & AnlegenZeit.ToString & " ms"
             ProgressBGW.Art = BGWProgressArt.MELDUNG
             ProgressBGW.Meldung = Meldung
             SenderBGW.ReportProgress(0, ProgressBGW)
@@ -119,10 +124,10 @@ Public Class FrmBPSpeedtest
                 BPArtikel.SetKey()
                 Try
                     BPArtikel.Fields("ARTNR").AsString = BPArtNr
-                    ' A number that is not found deletes nothing but is still counted, so the time
-                    ' also covers missing records.
+                    ' A number that is not found deletes nothing, but the time also covers it.
                     If BPArtikel.GotoKey() Then
                         BPArtikel.Delete()
+                        Geloescht += 1
                     End If
                 Catch ex As Exception
                 End Try
@@ -136,7 +141,7 @@ Public Class FrmBPSpeedtest
                 End If
             Next
             LoeschenZeit = SPDTSTSW.ElapsedMilliseconds
-            Meldung = DatensatzAnzahl.ToString & " Artikeldatensätze gelöscht: " & LoeschenZeit.ToString & " ms"
+            Meldung = Geloescht.ToString & " Artikeldatensätze gelöscht: " & LoeschenZeit.ToString & " ms"
             ProgressBGW.Art = BGWProgressArt.MELDUNG
             ProgressBGW.Meldung = Meldung
             SenderBGW.ReportProgress(0, ProgressBGW)
@@ -144,7 +149,7 @@ Public Class FrmBPSpeedtest
         ' In single-mode runs the other phase time stays 0, so ZG is just that phase; combined,
         ' e.g. 1163 + 1928 = 3091 ms.
         Dim ZG As Double = AnlegenZeit + LoeschenZeit
-        Meldung = DatensatzAnzahl.ToString & " Artikeldatensätze "
+        Meldung = If(Modus = "Loeschen", Geloescht, Angelegt).ToString & " Artikeldatensätze "
         Select Case Modus
             Case "Anlegen" : Meldung &= " angelegt: " & ZG.ToString & " ms"
             Case "Loeschen" : Meldung &= " gelöscht: " & ZG.ToString & " ms"
