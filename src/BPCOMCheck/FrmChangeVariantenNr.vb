@@ -151,6 +151,7 @@ Public Class FrmChangeVariantenNr
         BPMandant_ArtAP.Fields.Item("Nr").AsInteger = ZulöschendeAuspraegung
         If BPMandant_ArtAP.GotoKey = False Then
             Meldung = "Die Ausprägung: " & ZulöschendeAuspraegung.ToString & " kann nicht gefunden werden - hier wird abgebrochen."
+            MessageBox.Show(Meldung)
             GoTo Schlusspuenktchen
         End If
 
@@ -227,6 +228,8 @@ Scannen:
         'Jetzt wird der Nachfolger gesucht.
 
         Dim zaehler As Integer = 0
+        ' Articles whose change fails keep their old variant; they are listed at the end.
+        Dim Fehlerliste As New List(Of String)
         Do While BPArtikel.Eof = False And BPArtikel.Fields.Item("Artikelart").AsInteger = 5
             For i As Integer = 1 To AnzahlVarianten
                 Try
@@ -242,8 +245,8 @@ Scannen:
                             BPArtikel.Post()
                         End If
                     End If
-                Catch
-
+                Catch ex As Exception
+                    Fehlerliste.Add(BPArtikel.Fields.Item("ArtNr").Text & ": " & ex.Message)
                 End Try
             Next
             zaehler = zaehler + 1
@@ -293,7 +296,8 @@ Scannen:
                             BPArtikel.Post()
                         End If
                     End If
-                Catch
+                Catch ex As Exception
+                    Fehlerliste.Add(BPArtikel.Fields.Item("ArtNr").Text & ": " & ex.Message)
                 End Try
             Next
             zaehler = zaehler + 1
@@ -304,6 +308,9 @@ Scannen:
 
         PBarFortschritt.Visible = False
         LblFortschritt.Text = LblFortschritt.Text & " - alles abgearbeitet - damit beim Artikel die Variante auch wieder richtig angezeigt wird muss büro+ neu gestartet werden."
+        If Fehlerliste.Count > 0 Then
+            MessageBox.Show("Bei diesen Artikeln konnte die Variante nicht umgestellt werden:" & vbNewLine & String.Join(vbNewLine, Fehlerliste))
+        End If
 
 ' Reached on success and on abort; the variant list is refilled so it shows the current numbers.
 Schlusspuenktchen:
