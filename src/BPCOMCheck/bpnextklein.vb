@@ -73,10 +73,12 @@ Module bpnextklein
                                                     BPKundendaten.Postleitzahl)
         Catch ex As Exception
             ' Only this exact message text triggers a second Init. After a successful re-Init the
-            ' customer data call is not repeated, and execution continues with GetVersion.
+            ' customer data call is repeated, and execution continues with GetVersion.
             If ex.Message = "Büro Plus ist nicht initialisiert" Then
                 Try
                     BPapp.Init("GetKundendaten", "", "", "")
+                    BPapp.GetKundendaten(BPKundendaten.Kundennummer, BPKundendaten.Firmenname, _
+                                                            BPKundendaten.Postleitzahl)
                 Catch ex2 As Exception
                     Meldung = "Modul: BPgetKundendaten: Ein Fehler ist aufgetreten bei BPapp.GetKundendaten"
                     Cursor.Current = Cursors.Default
@@ -387,9 +389,9 @@ Module bpnextklein
 
             MsgBox(Meldung, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, _
                     "Fehler beim Zugriff auf " & BPProgrammversion)
-            ' A table that cannot be opened still returns "OK" after the message. "FEHLER" comes
-            ' only from a failed key setup or a record that is not found.
-            GoTo Ende
+            ' A table that cannot be opened returns "FEHLER" after the message, as do a failed key
+            ' setup and a record that is not found.
+            GoTo Fehler
         End Try
 
         ' A range left on the dataset would limit the key search to that range.
@@ -428,6 +430,7 @@ Module bpnextklein
                     ds.Indices("Nr").Select()
                     ds.SetKey()
                     ds.Fields("BelegNr").AsString = Suchwert1
+                    ds.KeyFieldCount = 1
                 Case "ADRESSEN"
                     ds.Indices("Nr").Select()
                     ds.SetKey()
@@ -562,9 +565,18 @@ Module bpnextklein
 
 Ende:
         BPReadAllValues = "OK"
-        Exit Function
+        GoTo Freigeben
 Fehler:
         BPReadAllValues = "FEHLER"
+Freigeben:
+        ' The dataset was created for this call only.
+        If Not IsNothing(ds) Then
+            Try
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(ds)
+            Catch ex As Exception
+
+            End Try
+        End If
     End Function
 
     Public Function BPMandanten_Auflisten(ByVal EigenerMandant As String) As String
