@@ -145,5 +145,9 @@ Public Class WerkzeugTests
         Assert.Contains("Verzinkt", Artikel.Fields("MEMO").Text)
         Assert.Contains("\b", Artikel.Fields("MEMO").Text)
         Assert.Contains(Artikel.RecordCount.ToString & " / " & Artikel.RecordCount.ToString & " Artikel", f.LblFortschritt.Text)
+
+        ' Pandoc cannot write into a missing folder; that is a failure, not an empty success.
+        Dim Ziel As String = Path.Combine(Path.GetTempPath(), "BPCOMCheck_fehlt", "x.rtf")
+        Assert.StartsWith("Pandoc_HTML2RTF: Pandoc hat die RTF Datei nicht erstellt", Pandoc_HTML2RTF("<p>x</p>", Path.Combine(Path.GetTempPath(), "BPCOMCheck.html"), Ziel, "C:\temp\pandoc.exe"))
     End Sub
 End Class

@@ -80,15 +80,31 @@ Module MdlPandocConvert
 
         ' Each path is quoted so spaces survive. The -s option makes Pandoc write a complete
         ' standalone RTF document instead of a fragment.
+        Dim ProzessID As Integer
         Try
-            ' Shell waits at most 5000 ms and its return value is not checked, so an empty result
-            ' does not prove that RTFDatei was written.
-            Shell(pfad, AppWinStyle.Hide, True, 5000)
+            ' Shell waits at most 5000 ms and returns 0 only when Pandoc has finished by then.
+            ProzessID = Shell(pfad, AppWinStyle.Hide, True, 5000)
         Catch ex As System.Exception
             tmpMeldung =
             "Pandoc_HTML2RTF: Beim Ausführen des Pandoc Umwandeln-Befehls ist ein Fehler aufgetreten: " & ex.Message
             Return tmpMeldung
         End Try
+
+        If ProzessID <> 0 Then
+            ' Still running: it is ended, so that it cannot write RTFDatei later.
+            Try
+                Process.GetProcessById(ProzessID).Kill()
+            Catch ex As System.Exception
+            End Try
+            tmpMeldung = "Pandoc_HTML2RTF: Pandoc ist nach 5 Sekunden nicht fertig geworden und wurde beendet."
+            If Not IsNothing(mdlAllgemein.Protokoll) Then mdlAllgemein.Protokoll.WriteErrorEntry(tmpMeldung)
+            Return tmpMeldung
+        End If
+        If Not System.IO.File.Exists(RTFDatei) Then
+            tmpMeldung = "Pandoc_HTML2RTF: Pandoc hat die RTF Datei nicht erstellt: " & RTFDatei
+            If Not IsNothing(mdlAllgemein.Protokoll) Then mdlAllgemein.Protokoll.WriteErrorEntry(tmpMeldung)
+            Return tmpMeldung
+        End If
 
         tmpMeldung = ""
         Pandoc_HTML2RTF = tmpMeldung
