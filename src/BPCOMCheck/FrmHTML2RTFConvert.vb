@@ -59,7 +59,8 @@ Public Class FrmHTML2RTFConvert
     Function BPAnzahl_freigeschalteter_Artikelbezeichnungen() As Integer
         Dim i As Integer
         Dim BezText As String
-        BPAnzahl_freigeschalteter_Artikelbezeichnungen = 1
+        ' 50 when every field up to BEZ50 can be read; the first missing one lowers it below.
+        BPAnzahl_freigeschalteter_Artikelbezeichnungen = 50
         Call BPArtikel.First
 
         For i = 1 To 50

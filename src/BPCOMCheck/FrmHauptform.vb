@@ -71,6 +71,8 @@ Public Class FrmHauptform
         cmdSpeedtest.Enabled = False
         cmdAuslesen.Enabled = False
         CmdHtml2RTFConvert.Enabled = False
+        CmdSonderfunktion.Enabled = False
+        CmdAdrUmsMail.Visible = False
         Cursor.Current = Cursors.WaitCursor
         ' The values are saved even if they are blank, unlike in FormClosing. The password is
         ' never stored.
@@ -124,18 +126,21 @@ Public Class FrmHauptform
         txtBPPruefung.Text = AbschnText
 
         checkfehler = False
+        ' Each opened key is closed again in the Finally of its check.
+        Dim Schluessel As Microsoft.Win32.RegistryKey = Nothing
 
         'Windows Registry Abfrage erfogt über: My.Computer.Registry.ClassesRoot
         Try
             ' The three registry checks are nested. Each runs only if the one before it found its
             ' key, and an exception such as denied access counts as not found.
-            If My.Computer.Registry.ClassesRoot.OpenSubKey("BpNT.Application") IsNot Nothing Then
+            Schluessel = My.Computer.Registry.ClassesRoot.OpenSubKey("BpNT.Application")
+            If Schluessel IsNot Nothing Then
                 checkfehler = True
             End If
         Catch ex As Exception
             checkfehler = False
         Finally
-            My.Computer.Registry.CurrentUser.Close()
+            If Schluessel IsNot Nothing Then Schluessel.Close()
         End Try
 
         If checkfehler Then
@@ -151,13 +156,14 @@ Public Class FrmHauptform
             'Windows Registry Abfrage erfogt über: My.Computer.Registry.LocalMachine
             checkfehler = False
             Try
-                If My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\BpNT.Application\Clsid") IsNot Nothing Then
+                Schluessel = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\BpNT.Application\Clsid")
+                If Schluessel IsNot Nothing Then
                     checkfehler = True
                 End If
             Catch ex As Exception
                 checkfehler = False
             Finally
-                My.Computer.Registry.CurrentUser.Close()
+                If Schluessel IsNot Nothing Then Schluessel.Close()
             End Try
 
             If checkfehler Then
@@ -172,13 +178,14 @@ Public Class FrmHauptform
             If checkfehler Then
                 checkfehler = False
                 Try
-                    If My.Computer.Registry.ClassesRoot.OpenSubKey("TypeLib\{C74FB8F0-A6EF-11D2-B95E-004005232B30}\1.0\0\win32") IsNot Nothing Then
+                    Schluessel = My.Computer.Registry.ClassesRoot.OpenSubKey("TypeLib\{C74FB8F0-A6EF-11D2-B95E-004005232B30}\1.0\0\win32")
+                    If Schluessel IsNot Nothing Then
                         checkfehler = True
                     End If
                 Catch ex As Exception
                     checkfehler = False
                 Finally
-                    My.Computer.Registry.CurrentUser.Close()
+                    If Schluessel IsNot Nothing Then Schluessel.Close()
                 End Try
 
                 If checkfehler Then
