@@ -642,6 +642,7 @@ Zweiter_Versuch:
                     ' Delete file
                     Try
                         Call File.Delete()
+                        lngFilesDeleted = lngFilesDeleted + 1
                     Catch ex As Exception
                         If Not IsNothing(Protokoll) Then
                             If Not IsNothing(Protokoll) Then
@@ -649,7 +650,6 @@ Zweiter_Versuch:
                             End If
                         End If
                     End Try
-                    lngFilesDeleted = lngFilesDeleted + 1
                 End If
             End If
         Next File
@@ -1052,7 +1052,7 @@ Zweiter_Versuch:
             End If
         Next
 
-        Return True
+        Return Knotengefunden
 
     End Function
 
@@ -1527,6 +1527,7 @@ Zweiter_Versuch:
         l_Responsestream.Close()
         L_WebResponse.Close()
         TSR.Close()
+        lb_result = True
 
         Return lb_result
 
@@ -1717,7 +1718,6 @@ Fehler:
 
         GetDatefromJulianDate = DateSerial(CInt(Jahr), CInt(Monat), CInt(Tag))
         GetDatefromJulianDate = GetDatefromJulianDate.AddDays(Fraction)
-        GetDatefromJulianDate = GetDatefromJulianDate.AddDays(0.5)
 
     End Function
     Public Function GetJulianDatefromDate(dt As DateTime) As Double
@@ -1998,6 +1998,12 @@ Fehler:
                 If IsNothing(Protokoll) = False Then
                     Protokoll.WriteErrorEntry("Fehler bei ExportData2CSV:" & vbCrLf & ex.Message)
                 End If
+                ' A failed write must not leave the file locked.
+                Try
+                    SW.Close()
+                    FS.Close()
+                Catch ex2 As Exception
+                End Try
                 Exit Function
             End Try
 
@@ -2054,6 +2060,12 @@ Fehler:
                     If IsNothing(Protokoll) = False Then
                         Protokoll.WriteErrorEntry("Fehler bei ExportData2CSV:" & vbCrLf & ex.Message)
                     End If
+                    ' A failed write must not leave the file locked.
+                    Try
+                        SW.Close()
+                        FS.Close()
+                    Catch ex2 As Exception
+                    End Try
                     Exit Function
                 End Try
             End If
@@ -2228,6 +2240,8 @@ Fehler:
         ' disposed here.
         Dim W = New MemoryStream(imageBytes, 0, imageBytes.Length)
         W.Write(imageBytes, 0, imageBytes.Length)
+        ' The image is read from the start of the stream.
+        W.Position = 0
         Return Image.FromStream(W, True)
 
     End Function
@@ -2399,11 +2413,11 @@ Fehler:
             Dim result As String
 
             ' Remove carriage returns and line feeds first as they have no effect in html anyway
-            result = source.Replace("\r", " ")
-            result = result.Replace("\n", " ")
+            result = source.Replace(vbCr, " ")
+            result = result.Replace(vbLf, " ")
 
             ' Replace multiple tabs with a single tab as 3 tabs looks fine but 10 looks a little strange and a tab is just a margin in HTML
-            result = result.Replace("\t", String.Empty)
+            result = result.Replace(vbTab, String.Empty)
 
             ' Replace all multiple spaces with a single space. It would look strange if you have 2 spaces because you hit the space bar twice and that is
             ' the same in html, a single space. This has to be done after the removal of returns and line feeds since they have the same effect as spaces,
@@ -2430,20 +2444,20 @@ Fehler:
             result = Regex.Replace(result, "(<style>).*(</style>)", String.Empty, RegexOptions.IgnoreCase)
 
             ' improve td-spacing
-            result = Regex.Replace(result, "<( )*td([^>])*>", "\t", RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "<( )*td([^>])*>", vbTab, RegexOptions.IgnoreCase)
 
             ' newline after br
-            result = Regex.Replace(result, "<( )*br( )*>", "\r", RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "<( )*br( )*>", vbCr, RegexOptions.IgnoreCase)
 
             ' newline after Listelement li
-            result = Regex.Replace(result, "<( )*li( )*>", "\r", RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "<( )*li( )*>", vbCr, RegexOptions.IgnoreCase)
 
             ' newline after div
-            result = Regex.Replace(result, "<( )*div([^>])*>", "\r\r", RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "<( )*div([^>])*>", vbCr & vbCr, RegexOptions.IgnoreCase)
             ' newline after tr
-            result = Regex.Replace(result, "<( )*tr([^>])*>", "\r\r", RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "<( )*tr([^>])*>", vbCr & vbCr, RegexOptions.IgnoreCase)
             ' newline after p
-            result = Regex.Replace(result, "<( )*p([^>])*>", "\r\r", RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "<( )*p([^>])*>", vbCr & vbCr, RegexOptions.IgnoreCase)
 
             ' Remove HTML tags
             result = Regex.Replace(result, "<[^>]*>", String.Empty, RegexOptions.IgnoreCase)
@@ -2483,25 +2497,27 @@ Fehler:
 
 
             ' Leerzeichen und Tabs zwischen Zeilenumbrüchen entfernen
-            result = result.Replace("\n", "\r")
-            result = Regex.Replace(result, "(\r)( )+(\r)", "\r\r", RegexOptions.IgnoreCase)
-            result = Regex.Replace(result, "(\t)( )+(\t)", "\t\t", RegexOptions.IgnoreCase)
-            result = Regex.Replace(result, "(\t)( )+(\r)", "\t\r", RegexOptions.IgnoreCase)
-            result = Regex.Replace(result, "(\r)( )+(\t)", "\r\t", RegexOptions.IgnoreCase)
-            result = Regex.Replace(result, "(\r)(\t)+(\r)", "\r\r", RegexOptions.IgnoreCase)
-            result = Regex.Replace(result, "(\r)(\t)+", "\r\t", RegexOptions.IgnoreCase)
+            result = result.Replace(vbLf, vbCr)
+            result = Regex.Replace(result, "(\r)( )+(\r)", vbCr & vbCr, RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "(\t)( )+(\t)", vbTab & vbTab, RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "(\t)( )+(\r)", vbTab & vbCr, RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "(\r)( )+(\t)", vbCr & vbTab, RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "(\r)(\t)+(\r)", vbCr & vbCr, RegexOptions.IgnoreCase)
+            result = Regex.Replace(result, "(\r)(\t)+", vbCr & vbTab, RegexOptions.IgnoreCase)
 
             ' Mehrfache Tabs reduzieren
-            Dim break As String = "\r\r\r"
-            Dim tabbreak As String = "\t\t\t\t\t"
+            Dim break As String = vbCr & vbCr & vbCr
+            Dim tabbreak As String = StrDup(5, vbTab)
             For i = 0 To result.Length
-                result = result.Replace(tabbreak, "\t\t\t\t")
-                break = break & "\r"
-                tabbreak = tabbreak & "\t"
+                result = result.Replace(tabbreak, StrDup(4, vbTab))
+                break = break & vbCr
+                tabbreak = tabbreak & vbTab
             Next
 
 
-            result = Replacestr(result, "\r\r", Microsoft.VisualBasic.vbCrLf)
+            ' A paragraph (two CR) becomes one line break, and so does a single CR left by br or li.
+            result = Replacestr(result, vbCr & vbCr, Microsoft.VisualBasic.vbCrLf)
+            result = Regex.Replace(result, "\r(?!\n)", Microsoft.VisualBasic.vbCrLf)
             Return result
         Catch ex As Exception
             Meldung = "Fehler beim HTML zu Text konvertieren. " & ex.Message
@@ -2525,6 +2541,8 @@ Fehler:
         If Right(Ordnername, 1) <> "\" Then Ordnername &= "\"
         Try
             Dim test As New IO.FileInfo(Ordnername & "TEST.TXT")
+            ' Only a file that could be created proves the right to write.
+            test.Create().Close()
             test.Delete()
             Return True
         Catch
@@ -2654,6 +2672,8 @@ Fehler:
         ' target is given, it is redrawn at its original size and saved there.
         If Not Upscale And factor >= 1 Then
             If Replace = True Then
+                ' The source stays as it is; only the lock that FromFile holds on it is released.
+                image.Dispose()
                 GoTo Aufraeumen
             End If
             newWidth = image.Width
@@ -2842,8 +2862,9 @@ Aufraeumen:
             Bildhöhe = Nothing
             Return filesize
         End Try
-        Dim myImage As Image = Image.FromStream(CType(fs, Stream))
+        Dim myImage As Image = Nothing
         Try
+            myImage = Image.FromStream(CType(fs, Stream))
             filesize = CInt(fs.Length)
             Bildbreite = myImage.Width
             Bildhöhe = myImage.Height
@@ -2853,6 +2874,7 @@ Aufraeumen:
             Bildbreite = Nothing
             Bildhöhe = Nothing
         End Try
+        If myImage IsNot Nothing Then myImage.Dispose()
         fs.Close()
         fs.Dispose()
 

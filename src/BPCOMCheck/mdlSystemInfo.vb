@@ -168,9 +168,10 @@ Module mdlSystemInfo
         Properties = info.Properties
         For Each [Property] In Properties
           Try
-            ' Exit For leaves only the property loop; every processor object appends its own text.
+            ' Exit For leaves only the property loop; every processor object appends its own line,
+            ' and the last line break is removed below.
             If [Property].Name.Contains("AddressWidth") Then
-              Meldung += CStr([Property].Value) & " Bit Betriebssystem"  ' xxx Bit
+              Meldung += CStr([Property].Value) & " Bit Betriebssystem" & vbCrLf  ' xxx Bit
               Exit For
             End If
           Catch ex As Exception
@@ -203,7 +204,7 @@ Public Function GetHDDSerialNo(Optional ByVal LWBuchstabe As String = "C") As St
     ' Leider muss das Laufwerk angegeben werden. Wenn bei einem Rechner C: die SN 600006 aufweist,
     ' hat ein anderer mit gleicher C-SN oder gleichen SN für C und D eine andere!
     strHDD = "HDD (" & LWBuchstabe & ":\) SerNr: " & oMgmt("VolumeSerialNumber").ToString & " " &
-                      "Hersteller: " & oMgmt("Manufacturer").ToString & " " &
+                      "Hersteller: " & FestplattenHersteller(LWBuchstabe) & " " &
                       "Name: " & oMgmt("Name").ToString & " " &
                       "SystemName: " & oMgmt("SystemName").ToString
   Catch ex As Exception
@@ -240,7 +241,7 @@ Public Function GetHDDModel(Optional ByVal LWBuchstabe As String = "C") As Strin
     oMgmt.Get()
 
     Try
-      tmp = "HDD (" & LWBuchstabe & ":\) Hersteller: " & oMgmt("Manufacturer").ToString
+      tmp = "HDD (" & LWBuchstabe & ":\) Hersteller: " & FestplattenHersteller(LWBuchstabe)
     Catch ex As Exception
     End Try
 
@@ -255,6 +256,19 @@ Public Function GetHDDModel(Optional ByVal LWBuchstabe As String = "C") As Strin
     End Try
 
   GetHDDManufacturer = tmp
+  End Function
+
+  ' Logical disks have no manufacturer: it is read from the physical disk that holds the drive's
+  ' partition. Empty when no disk is found.
+  Private Function FestplattenHersteller(ByVal LWBuchstabe As String) As String
+    Dim Partitionen As New ManagementObjectSearcher("ASSOCIATORS OF {Win32_LogicalDisk.DeviceID='" & LWBuchstabe & ":'} WHERE AssocClass = Win32_LogicalDiskToPartition")
+    For Each Partition As ManagementObject In Partitionen.Get()
+      Dim Platten As New ManagementObjectSearcher("ASSOCIATORS OF {Win32_DiskPartition.DeviceID='" & Partition("DeviceID").ToString & "'} WHERE AssocClass = Win32_DiskDriveToDiskPartition")
+      For Each Platte As ManagementObject In Platten.Get()
+        Return Platte("Manufacturer").ToString
+      Next
+    Next
+    Return ""
   End Function
 
   ' HDD Gesamtgröße
