@@ -109,7 +109,7 @@ Namespace BpNT
         End Sub
     End Class
     ''' <summary>
-    ''' GetEnumerator carries DispId -4, the standard COM enumeration ID, and TypeLibFunc flag 1
+    ''' GetEnumerator carries DispId -4, the standard COM enumeration ID, and TypeLibFunc FRestricted
     ''' marks it restricted. EnumeratorToEnumVariantMarshaler wraps the returned IEnumVARIANT as an
     ''' IEnumerator, which is what makes For Each work. Values(Name) returns a VARIANT, so the
     ''' Object's type depends on the stored value and needs a conversion.
@@ -132,7 +132,7 @@ Namespace BpNT
         'GetEnumerator
         '*Methode*
         <DispId(-4)> _
-        <TypeLibFunc(CShort(1))> _
+        <TypeLibFunc(TypeLibFuncFlags.FRestricted)> _
         Public Overridable Function GetEnumerator() As _
           <MarshalAs(UnmanagedType.CustomMarshaler, _
                   MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> _
@@ -264,7 +264,7 @@ Namespace BpNT
         End Property
         'GetEnumerator
         '*Methode*
-        <TypeLibFunc(CShort(1))> _
+        <TypeLibFunc(TypeLibFuncFlags.FRestricted)> _
         <DispId(-4)> _
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> _
           IEnumerator Implements IAutoFieldInfos.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
@@ -300,7 +300,7 @@ Namespace BpNT
         'GetEnumerator
         '*Methode*
         <DispId(-4)> _
-        <TypeLibFunc(CShort(1))> _
+        <TypeLibFunc(TypeLibFuncFlags.FRestricted)> _
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> IEnumerator Implements IAutoFields.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
         End Function
         'Item
@@ -372,7 +372,7 @@ Namespace BpNT
         'GetEnumerator
         '*Methode*
         <DispId(-4)> _
-        <TypeLibFunc(CShort(1))> _
+        <TypeLibFunc(TypeLibFuncFlags.FRestricted)> _
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> _
           IEnumerator Implements IAutoIndexFieldInfos.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
         End Function
@@ -398,7 +398,7 @@ Namespace BpNT
         End Property
         'GetEnumerator
         '*Methode*
-        <TypeLibFunc(CShort(1))> _
+        <TypeLibFunc(TypeLibFuncFlags.FRestricted)> _
         <DispId(-4)> _
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> _
           IEnumerator Implements IAutoIndexFields.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
@@ -426,7 +426,7 @@ Namespace BpNT
         'GetEnumerator
         '*Methode*
         <DispId(-4)> _
-        <TypeLibFunc(CShort(1))> _
+        <TypeLibFunc(TypeLibFuncFlags.FRestricted)> _
         Public Overridable Function GetEnumerator() As <MarshalAs(UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> _
           IEnumerator Implements IAutoIndexInfos.GetEnumerator, System.Collections.IEnumerable.GetEnumerator
         End Function

@@ -3,12 +3,12 @@ Imports System.Runtime.CompilerServices
 
 Namespace BpNT
 ''' <summary>
-''' TypeLibType 4160 is FDispatchable plus FDual, so members are reachable both through IDispatch by
+''' TypeLibType FDispatchable plus FDual means that members are reachable both through IDispatch by
 ''' DispId and through the vtable. The vtable holds the IAutoBase members first and then this
 ''' interface's members in declaration order. Members must therefore not be reordered, inserted
 ''' between others or removed.
 ''' </summary>
-<ComImport(), Guid("AAB5A627-AFB6-42DD-91D0-DEFA629EE940"), TypeLibType(4160S), ComVisible(True)> _
+<ComImport(), Guid("AAB5A627-AFB6-42DD-91D0-DEFA629EE940"), TypeLibType(TypeLibTypeFlags.FDual Or TypeLibTypeFlags.FDispatchable), ComVisible(True)> _
 Public Interface IAutoSpecialEBaySync
   Inherits IAutoBase
   ''' <summary>
@@ -28,7 +28,7 @@ End Interface
 ''' The same dual layout rule applies here. The DispIds 202, 301 and 302 are fixed identifiers and
 ''' need not be contiguous.
 ''' </summary>
-<ComImport(), TypeLibType(4160S), Guid("131BBAC3-E7A1-41B7-8693-4F8E41BFB339"), ComVisible(True)> _
+<ComImport(), TypeLibType(TypeLibTypeFlags.FDual Or TypeLibTypeFlags.FDispatchable), Guid("131BBAC3-E7A1-41B7-8693-4F8E41BFB339"), ComVisible(True)> _
 Public Interface IAutoSpecialEBilanz
   Inherits IAutoBase
   <MethodImpl(MethodImplOptions.InternalCall), DispId(202)> _
@@ -41,7 +41,7 @@ Public Interface IAutoSpecialEBilanz
 End Interface
 
 
-<ComImport(), TypeLibType(4160S), Global.System.Runtime.InteropServices.GuidAttribute("B57A6E27-4503-4AE6-84E7-6239A4969A74"), ComVisible(True)> _
+<ComImport(), TypeLibType(TypeLibTypeFlags.FDual Or TypeLibTypeFlags.FDispatchable), Global.System.Runtime.InteropServices.GuidAttribute("B57A6E27-4503-4AE6-84E7-6239A4969A74"), ComVisible(True)> _
            Public Interface IAutoSpecialKontenAnalyse
   Inherits IAutoBase
   ''' <summary>
@@ -67,7 +67,7 @@ End Interface
 End Interface
 
 
-<ComImport(), TypeLibType(4160S), Global.System.Runtime.InteropServices.GuidAttribute("C13A0982-20E3-4B28-8765-AB14027E0B09"), ComVisible(True)> _
+<ComImport(), TypeLibType(TypeLibTypeFlags.FDual Or TypeLibTypeFlags.FDispatchable), Global.System.Runtime.InteropServices.GuidAttribute("C13A0982-20E3-4B28-8765-AB14027E0B09"), ComVisible(True)> _
            Public Interface IAutoSpecialOffenePosten
 
   Inherits IAutoBase
@@ -91,7 +91,7 @@ End Interface
 End Interface
 
 
-<ComImport(), Global.System.Runtime.InteropServices.GuidAttribute("A161FFD0-B7F5-4343-A0D2-B34A57F88336"), TypeLibType(4160S), ComVisible(True)> _
+<ComImport(), Global.System.Runtime.InteropServices.GuidAttribute("A161FFD0-B7F5-4343-A0D2-B34A57F88336"), TypeLibType(TypeLibTypeFlags.FDual Or TypeLibTypeFlags.FDispatchable), ComVisible(True)> _
 Public Interface IAutoSpecialPrinterArea
   Inherits IAutoBase
   ''' <summary>
