@@ -31,10 +31,10 @@ Public Class FrmHauptform
     End Sub
 
     Private Sub FrmHauptform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim fehlerCheck As Boolean = False
+        Dim SchluesselVorhanden As Boolean = False
         Try
             If My.Computer.Registry.CurrentUser.OpenSubKey("Software\Allerex\BPCOMCheck") IsNot Nothing Then
-                fehlerCheck = True
+                SchluesselVorhanden = True
             End If
         Finally
             My.Computer.Registry.CurrentUser.Close()
@@ -42,7 +42,7 @@ Public Class FrmHauptform
 
         ' Registry.GetValue returns Nothing when the key itself is missing and returns the ""
         ' default only when the key exists, so the key is created here before the fields are read.
-        If fehlerCheck = False Then
+        If SchluesselVorhanden = False Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Allerex\BPCOMCheck")
         End If
 
@@ -64,7 +64,7 @@ Public Class FrmHauptform
     ''' </summary>
     Private Sub CmdPrüfen_Click(sender As Object, e As EventArgs) Handles cmdprüfen.Click
         Dim AbschnText As String = ""
-        Dim checkfehler As Boolean = False
+        Dim SchluesselGefunden As Boolean = False
         Dim checkfehler2 As Boolean = False
         RTFHilfe.Visible = False
         cmdTabellenundFelder.Enabled = False
@@ -125,7 +125,7 @@ Public Class FrmHauptform
         End If
         txtBPPruefung.Text = AbschnText
 
-        checkfehler = False
+        SchluesselGefunden = False
         ' Each opened key is closed again in the Finally of its check.
         Dim Schluessel As Microsoft.Win32.RegistryKey = Nothing
 
@@ -135,15 +135,15 @@ Public Class FrmHauptform
             ' key, and an exception such as denied access counts as not found.
             Schluessel = My.Computer.Registry.ClassesRoot.OpenSubKey("BpNT.Application")
             If Schluessel IsNot Nothing Then
-                checkfehler = True
+                SchluesselGefunden = True
             End If
         Catch ex As Exception
-            checkfehler = False
+            SchluesselGefunden = False
         Finally
             If Schluessel IsNot Nothing Then Schluessel.Close()
         End Try
 
-        If checkfehler Then
+        If SchluesselGefunden Then
             AbschnText = AbschnText & vbNewLine & "* Windows Registry CLSID für COM Anwendung vorhanden. (ClassesRoot)"
         Else
             AbschnText = AbschnText & vbNewLine & "* Windows Registry CLSID für COM Anwendung NICHT vorhanden."
@@ -152,21 +152,21 @@ Public Class FrmHauptform
         End If
         txtBPPruefung.Text = AbschnText
 
-        If checkfehler Then
+        If SchluesselGefunden Then
             'Windows Registry Abfrage erfogt über: My.Computer.Registry.LocalMachine
-            checkfehler = False
+            SchluesselGefunden = False
             Try
                 Schluessel = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\BpNT.Application\Clsid")
                 If Schluessel IsNot Nothing Then
-                    checkfehler = True
+                    SchluesselGefunden = True
                 End If
             Catch ex As Exception
-                checkfehler = False
+                SchluesselGefunden = False
             Finally
                 If Schluessel IsNot Nothing Then Schluessel.Close()
             End Try
 
-            If checkfehler Then
+            If SchluesselGefunden Then
                 AbschnText = AbschnText & vbNewLine & "* Windows Registry CLSID für COM Anwendung vorhanden. (HKEY_LOCAL_MACHINE)"
             Else
                 AbschnText = AbschnText & vbNewLine & "* Windows Registry CLSID für COM Anwendung NICHT vorhanden."
@@ -175,20 +175,20 @@ Public Class FrmHauptform
 
             End If
             txtBPPruefung.Text = AbschnText
-            If checkfehler Then
-                checkfehler = False
+            If SchluesselGefunden Then
+                SchluesselGefunden = False
                 Try
                     Schluessel = My.Computer.Registry.ClassesRoot.OpenSubKey("TypeLib\{C74FB8F0-A6EF-11D2-B95E-004005232B30}\1.0\0\win32")
                     If Schluessel IsNot Nothing Then
-                        checkfehler = True
+                        SchluesselGefunden = True
                     End If
                 Catch ex As Exception
-                    checkfehler = False
+                    SchluesselGefunden = False
                 Finally
                     If Schluessel IsNot Nothing Then Schluessel.Close()
                 End Try
 
-                If checkfehler Then
+                If SchluesselGefunden Then
                     AbschnText = AbschnText & vbNewLine & "* Windows Registry CLSID für COM Anwendung vorhanden. (TypeLib)"
                 Else
                     AbschnText = AbschnText & vbNewLine & "* Windows Registry CLSID für COM Anwendung NICHT vorhanden."
@@ -198,7 +198,7 @@ Public Class FrmHauptform
                 End If
                 txtBPPruefung.Text = AbschnText
 
-                If checkfehler Then
+                If SchluesselGefunden Then
                     BPVersion_Registry()
                     AbschnText = AbschnText & vbNewLine & "* Programmversion: " & BPProgrammversion
                     AbschnText = AbschnText & vbNewLine & "  Build: " & BPProgrammversionHauptnummer.ToString & "." & BPProgrammversionBuildNummer.ToString
@@ -210,10 +210,10 @@ Public Class FrmHauptform
                     txtBPPruefung.Text = AbschnText
 
                     Try
-                        ' Builds below 6873 end the test. An exception from the comparison is only
+                        ' Builds below BPMindestversion end the test. An exception from the comparison is only
                         ' reported, and the checks go on.
-                        If BPProgrammversionBuildNummer < 6873 Then
-                            AbschnText = AbschnText & vbNewLine & "Die gefundene Version von büro+ ist für den Test mit dieser Software zu alt. Es wird mind. Version " & (6873).ToString() & " benötigt."
+                        If BPProgrammversionBuildNummer < BPMindestversion Then
+                            AbschnText = AbschnText & vbNewLine & "Die gefundene Version von büro+ ist für den Test mit dieser Software zu alt. Es wird mind. Version " & BPMindestversion.ToString() & " benötigt."
                             txtBPPruefung.Text = AbschnText
                             GoTo ExitSub
                         End If
