@@ -7,7 +7,7 @@ Public Class FrmChangeVariantenNr
     ''' <summary>
     ''' Closing this form brings the main form back to the front.
     ''' </summary>
-    Private Sub FrmAdressenUmsatzMail_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmChangeVariantenNr_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         FrmHauptform.Show()
         FrmHauptform.BringToFront()
         Me.Hide()
@@ -117,7 +117,7 @@ Public Class FrmChangeVariantenNr
         Next
 
         Meldung = "Sind Sie sicher, dass von der Ausprägung: " & vbNewLine
-        Meldung = Meldung & ComboAuspraegung.Text.ToString & vbNewLine
+        Meldung = Meldung & ComboAuspraegung.Text & vbNewLine
         Meldung = Meldung & "die Variante mit der Nummer / Kubez: " & vbNewLine
         Meldung = Meldung & ComboVariante.Text & vbNewLine
         Meldung = Meldung & "in die neue Variante: " & vbNewLine

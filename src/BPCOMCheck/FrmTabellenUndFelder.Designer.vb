@@ -42,7 +42,7 @@ Partial Class FrmTabellenundFelder
         Me.CmdErsetzen = New System.Windows.Forms.Button()
         Me.GrpBox = New System.Windows.Forms.GroupBox()
         Me.ChkWertBoolean = New System.Windows.Forms.CheckBox()
-        Me.LblWartFalschWert = New System.Windows.Forms.Label()
+        Me.LblWahrFalschWert = New System.Windows.Forms.Label()
         Me.RTFHinweis = New System.Windows.Forms.RichTextBox()
         Me.PanelHintergrund = New System.Windows.Forms.PictureBox()
         Me.LblExportpfad = New System.Windows.Forms.Label()
@@ -207,7 +207,7 @@ Partial Class FrmTabellenundFelder
         'GrpBox
         '
         Me.GrpBox.Controls.Add(Me.ChkWertBoolean)
-        Me.GrpBox.Controls.Add(Me.LblWartFalschWert)
+        Me.GrpBox.Controls.Add(Me.LblWahrFalschWert)
         Me.GrpBox.Controls.Add(Me.RTFHinweis)
         Me.GrpBox.Controls.Add(Me.TxtWertString)
         Me.GrpBox.Controls.Add(Me.LblWertString)
@@ -230,15 +230,15 @@ Partial Class FrmTabellenundFelder
         Me.ChkWertBoolean.TabIndex = 40
         Me.ChkWertBoolean.UseVisualStyleBackColor = True
         '
-        'LblWartFalschWert
+        'LblWahrFalschWert
         '
-        Me.LblWartFalschWert.AutoSize = True
-        Me.LblWartFalschWert.BackColor = System.Drawing.Color.Transparent
-        Me.LblWartFalschWert.Location = New System.Drawing.Point(386, 25)
-        Me.LblWartFalschWert.Name = "LblWartFalschWert"
-        Me.LblWartFalschWert.Size = New System.Drawing.Size(75, 13)
-        Me.LblWartFalschWert.TabIndex = 38
-        Me.LblWartFalschWert.Text = "Wahr / Falsch"
+        Me.LblWahrFalschWert.AutoSize = True
+        Me.LblWahrFalschWert.BackColor = System.Drawing.Color.Transparent
+        Me.LblWahrFalschWert.Location = New System.Drawing.Point(386, 25)
+        Me.LblWahrFalschWert.Name = "LblWahrFalschWert"
+        Me.LblWahrFalschWert.Size = New System.Drawing.Size(75, 13)
+        Me.LblWahrFalschWert.TabIndex = 38
+        Me.LblWahrFalschWert.Text = "Wahr / Falsch"
         '
         'RTFHinweis
         '
@@ -545,7 +545,7 @@ Partial Class FrmTabellenundFelder
     Friend WithEvents Beschreibung As DataGridViewTextBoxColumn
     Friend WithEvents Typ As DataGridViewTextBoxColumn
     Friend WithEvents Länge As DataGridViewTextBoxColumn
-    Friend WithEvents LblWartFalschWert As Label
+    Friend WithEvents LblWahrFalschWert As Label
     Friend WithEvents PanelHintergrund As PictureBox
     Friend WithEvents ChkWertBoolean As CheckBox
     Friend WithEvents LblExportpfad As Label

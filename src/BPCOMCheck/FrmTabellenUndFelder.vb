@@ -122,12 +122,12 @@ Public Class FrmTabellenundFelder
         ' exception in this loop ends the listing silently, and the grid keeps the fields added so
         ' far.
         For Each BPFelder As IAutoField In DS.Fields
-            Select Case BPFelder.FieldType.ToString.ToUpper 'Achtung, diese .ToUpper rufen die Entwickler -  nicht ich!
+            Select Case BPFelder.FieldType.ToUpper 'Achtung, diese .ToUpper rufen die Entwickler -  nicht ich!
                 Case "BYTES", "AUTOINC"
                 Case Else
                     ' The type is stored upper-cased because RowEnter compares it with "BOOLEAN",
                     ' "DATE" and "DATETIME".
-                    DGVBPFelder.Rows.Add(BPFelder.Name, BPFelder.Info, BPFelder.FieldType.ToString.ToUpper, BPFelder.FieldInfo.Size)
+                    DGVBPFelder.Rows.Add(BPFelder.Name, BPFelder.Info, BPFelder.FieldType.ToUpper, BPFelder.FieldInfo.Size)
             End Select
             i = i + 1
             PBarFortschritt.Value = i
@@ -240,10 +240,10 @@ Public Class FrmTabellenundFelder
                 ChkWertBoolean.Enabled = True
                 DtpWertDatum.Enabled = False
 
-                PanelHintergrund.Left = LblWartFalschWert.Left - 5
-                PanelHintergrund.Width = LblWartFalschWert.Width + 10
-                PanelHintergrund.Top = LblWartFalschWert.Top - 5
-                PanelHintergrund.Height = LblWartFalschWert.Height + ChkWertBoolean.Height + 20
+                PanelHintergrund.Left = LblWahrFalschWert.Left - 5
+                PanelHintergrund.Width = LblWahrFalschWert.Width + 10
+                PanelHintergrund.Top = LblWahrFalschWert.Top - 5
+                PanelHintergrund.Height = LblWahrFalschWert.Height + ChkWertBoolean.Height + 20
 
             Case "DATE", "DATETIME"
 
@@ -375,7 +375,6 @@ Public Class FrmTabellenundFelder
         Dim Tabellenname As String = ""
         Dim ZeilenzählerAnzahl As Integer = 0
         Dim DSBestandCSV As New DataSet 'Integration ohne GDPR
-        Dim ZielTabelle As New DataTable 'Integration ohne GDPR
         Dim ZielSpalte As DataColumn = Nothing 'Integration ohne GDPR
         Dim ZielZeile As DataRow = Nothing 'Integration ohne GDPR
         Dim DurchgangOK As Boolean = False 'Integration ohne GDPR
@@ -445,7 +444,7 @@ Public Class FrmTabellenundFelder
 
             DurchgangOK = False
 
-            Select Case DBKopfdaten.FieldType.ToString.ToUpper
+            Select Case DBKopfdaten.FieldType.ToUpper
                 ' This skip list and the one in the row loop below must name the same types. A
                 ' field that gets no column here but is written there makes the DataRow indexer
                 ' throw for an unknown column name.
@@ -502,7 +501,7 @@ Public Class FrmTabellenundFelder
         While Not BPDataset.Eof
             ZielZeile = DSBestandCSV.Tables(Tabellenname).NewRow
             For Each DBKopfdaten As IAutoField In BPDataset.Fields
-                Select Case DBKopfdaten.FieldType.ToString.ToUpper
+                Select Case DBKopfdaten.FieldType.ToUpper
                     Case "BYTES", "AUTOINC", "TABLE", "BLOBTABLE", "BILD", "ARRAY", "BLOB", "STRINGLIST"
                         'Spalte nicht anbinden, z.B. binäre Daten
                     Case "BOOLEAN"
@@ -649,26 +648,26 @@ Public Class FrmTabellenundFelder
 
     Private Sub DGVBPFelder_CurrentCellChanged(sender As Object, e As EventArgs) Handles DGVBPFelder.CurrentCellChanged
 
-        Dim WertString As String
+        Dim GewaehlterFeldname As String
 
         ' The current row is already the new one here, the selection not yet.
         If DGVBPFelder.CurrentRow Is Nothing Then
             Exit Sub
         End If
 
-        WertString = DGVBPFelder.CurrentRow.Cells(0).Value
+        GewaehlterFeldname = DGVBPFelder.CurrentRow.Cells(0).Value
 
         Try
             ' LblWert keeps the selected field name, and the paging buttons read the value of this
             ' field through it.
-            LblWert.Text = WertString
+            LblWert.Text = GewaehlterFeldname
 
             If BPDataset.RecordCount = 0 Then
                 TxtWert.Text = "<KEINE DATEN GEFUNDEN>"
                 Exit Sub
             End If
 
-            TxtWert.Text = StringNOTDBNull(BPDataset.Fields(WertString).Text, "")
+            TxtWert.Text = StringNOTDBNull(BPDataset.Fields(GewaehlterFeldname).Text, "")
         Catch ex As Exception
 
         End Try
