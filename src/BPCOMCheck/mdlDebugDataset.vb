@@ -8,7 +8,7 @@ Module mdlDebugDataset
 
   ' Exportiert den Inhalt einer Tabelle (ein DataSet)
   ' Ins Clipboard
-  Public Sub ShowDSInOutputWindow(ds As DataSet, Optional sTable As String = "", Optional Anzahl As Integer = 100)
+  Public Sub CopyDSToClipboard(ds As DataSet, Optional sTable As String = "", Optional Anzahl As Integer = 100)
     Dim Text As String = ""
     Dim tTable As DataTable
 
@@ -33,17 +33,17 @@ Module mdlDebugDataset
     ' empty set shows the message above instead.
     If IsNothing(tTable) Then Exit Sub
     ' Tabelle durchgehen
-    Dim NichtArchivieren As Boolean = True
+    Dim KopfzeileSchreiben As Boolean = True
     Dim iZahl As Integer = 0
     For Each row In tTable.Rows
       ' Keys und Spaltentitel
-      If NichtArchivieren Then
+      If KopfzeileSchreiben Then
         For Each col In tTable.Columns
           ' Byte[] columns are skipped here and in the row loop alike, so header and values stay
           ' aligned.
           If col.DataType.Name <> "Byte[]" Then
             Try
-              tmp = col.ColumnName & "(" & col.DataType.Name.ToString & ")" & vbTab
+              tmp = col.ColumnName & "(" & col.DataType.Name & ")" & vbTab
             Catch ex As Exception
             End Try
             Text &= tmp
@@ -51,7 +51,7 @@ Module mdlDebugDataset
         Next
         Text &= vbCrLf
 
-        NichtArchivieren = False
+        KopfzeileSchreiben = False
       End If
 
       For Each col In tTable.Columns

@@ -18,7 +18,7 @@ Module MdlPandocConvert
                                     Optional ByVal HTMLDatei As String = "",
                                     Optional ByVal RTFDatei As String = "",
                                     Optional ByVal PandocPfad As String = "") As String
-        Dim pfad As String
+        Dim Befehlszeile As String
         Dim tmpMeldung As String
 
         If RTFDatei = "" Then
@@ -76,14 +76,14 @@ Module MdlPandocConvert
 
         ' pandoc Shell ausführen - um HTML in RTF umzuwandeln
         ' ""d:\simplehtml.html"" -f html -t rtf -s -o ""d:\simplertf""
-        pfad = Chr(34) & PandocPfad & Chr(34) & " " & Chr(34) & HTMLDatei & Chr(34) & " -f html -t rtf -s -o " & Chr(34) & RTFDatei & Chr(34)
+        Befehlszeile = Chr(34) & PandocPfad & Chr(34) & " " & Chr(34) & HTMLDatei & Chr(34) & " -f html -t rtf -s -o " & Chr(34) & RTFDatei & Chr(34)
 
         ' Each path is quoted so spaces survive. The -s option makes Pandoc write a complete
         ' standalone RTF document instead of a fragment.
         Dim ProzessID As Integer
         Try
             ' Shell waits at most 5000 ms and returns 0 only when Pandoc has finished by then.
-            ProzessID = Shell(pfad, AppWinStyle.Hide, True, 5000)
+            ProzessID = Shell(Befehlszeile, AppWinStyle.Hide, True, 5000)
         Catch ex As System.Exception
             tmpMeldung =
             "Pandoc_HTML2RTF: Beim Ausführen des Pandoc Umwandeln-Befehls ist ein Fehler aufgetreten: " & ex.Message
@@ -106,8 +106,7 @@ Module MdlPandocConvert
             Return tmpMeldung
         End If
 
-        tmpMeldung = ""
-        Pandoc_HTML2RTF = tmpMeldung
+        Pandoc_HTML2RTF = ""
     End Function
 
 End Module
