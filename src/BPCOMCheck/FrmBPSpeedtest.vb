@@ -146,14 +146,14 @@ Public Class FrmBPSpeedtest
             ProgressBGW.Meldung = Meldung
             SenderBGW.ReportProgress(0, ProgressBGW)
         End If
-        ' In single-mode runs the other phase time stays 0, so ZG is just that phase; combined,
+        ' In single-mode runs the other phase time stays 0, so GesamtZeit is just that phase; combined,
         ' e.g. 1163 + 1928 = 3091 ms.
-        Dim ZG As Double = AnlegenZeit + LoeschenZeit
+        Dim GesamtZeit As Double = AnlegenZeit + LoeschenZeit
         Meldung = If(Modus = "Loeschen", Geloescht, Angelegt).ToString & " Artikeldatensätze "
         Select Case Modus
-            Case "Anlegen" : Meldung &= " angelegt: " & ZG.ToString & " ms"
-            Case "Loeschen" : Meldung &= " gelöscht: " & ZG.ToString & " ms"
-            Case "AnlegenUndLoeschen" : Meldung &= " angelegt und gelöscht: " & ZG.ToString & " ms"
+            Case "Anlegen" : Meldung &= " angelegt: " & GesamtZeit.ToString & " ms"
+            Case "Loeschen" : Meldung &= " gelöscht: " & GesamtZeit.ToString & " ms"
+            Case "AnlegenUndLoeschen" : Meldung &= " angelegt und gelöscht: " & GesamtZeit.ToString & " ms"
         End Select
         ProgressBGW.Art = BGWProgressArt.MELDUNG
         ProgressBGW.Meldung = Meldung

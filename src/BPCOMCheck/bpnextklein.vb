@@ -180,12 +180,12 @@ Module bpnextklein
     End Sub
     
     Public Function BPVersion_Registry() As String
-        Dim Registryshlüssel As String = ""
+        Dim Registryschlüssel As String = ""
         Dim Registrywert As String = Nothing
 
-        Registryshlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\microtech\Buero Plus\NexT\"
+        Registryschlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\microtech\Buero Plus\NexT\"
         Dim Version_BpNext As String = ""
-        Dim Version_BpLong As String = ""
+        Dim Version_TK As String = ""
         Dim fvi_NT As System.Diagnostics.FileVersionInfo
         Dim BuildVersion_bp As Integer = 0
         Dim BuildVersion_TK As Integer = 0
@@ -194,7 +194,7 @@ Module bpnextklein
         Dim Version As String = ""
 
         Try
-            Registrywert = My.Computer.Registry.GetValue(Registryshlüssel, "Programmpfad", Nothing)
+            Registrywert = My.Computer.Registry.GetValue(Registryschlüssel, "Programmpfad", Nothing)
         Catch ex As Exception
             Registrywert = Nothing
         End Try
@@ -232,9 +232,9 @@ Module bpnextklein
         Else
             ' The Wow6432Node key is tried only when the first key has no value. A path that is
             ' present but points to a missing file does not fall back.
-            Registryshlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\microtech\Buero Plus\NexT\"
+            Registryschlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\microtech\Buero Plus\NexT\"
             Try
-                Registrywert = My.Computer.Registry.GetValue(Registryshlüssel, "Programmpfad", Nothing)
+                Registrywert = My.Computer.Registry.GetValue(Registryschlüssel, "Programmpfad", Nothing)
             Catch ex As Exception
                 Registrywert = Nothing
             End Try
@@ -269,9 +269,9 @@ Module bpnextklein
             End If
         End If
 
-        Registryshlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\BlueSolution\TopKontor ERP\Buero Plus\NexT\"
+        Registryschlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\BlueSolution\TopKontor ERP\Buero Plus\NexT\"
         Try
-            Registrywert = My.Computer.Registry.GetValue(Registryshlüssel, "Programmpfad", Nothing)
+            Registrywert = My.Computer.Registry.GetValue(Registryschlüssel, "Programmpfad", Nothing)
         Catch ex As Exception
             Registrywert = Nothing
         End Try
@@ -293,18 +293,18 @@ Module bpnextklein
                 If fvi_NT.FileBuildPart > 3000 Then
                     Version = CStr(fvi_NT.FileBuildPart)
                 End If
-                Version_BpLong = "Topkontor ERP " & New String(fvi_NT.FileVersion.ToCharArray) & "|" & Version
+                Version_TK = "Topkontor ERP " & New String(fvi_NT.FileVersion.ToCharArray) & "|" & Version
                 HeadVersion_TK = fvi_NT.FileMajorPart
                 BuildVersion_TK = CInt(Version)
             Else
-                Version_BpLong = "Topkontor ERP 0|0"
+                Version_TK = "Topkontor ERP 0|0"
                 HeadVersion_TK = 0
                 BuildVersion_TK = 0
             End If
         Else
-            Registryshlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\BlueSolution\TopKontor ERP\Buero Plus\NexT\"
+            Registryschlüssel = "HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\BlueSolution\TopKontor ERP\Buero Plus\NexT\"
             Try
-                Registrywert = My.Computer.Registry.GetValue(Registryshlüssel, "Programmpfad", Nothing)
+                Registrywert = My.Computer.Registry.GetValue(Registryschlüssel, "Programmpfad", Nothing)
             Catch ex As Exception
                 Registrywert = Nothing
             End Try
@@ -324,16 +324,16 @@ Module bpnextklein
                     If fvi_NT.FileBuildPart > 3000 Then
                         Version = CStr(fvi_NT.FileBuildPart)
                     End If
-                    Version_BpLong = "Topkontor ERP " & New String(fvi_NT.FileVersion.ToCharArray) & "|" & Version
+                    Version_TK = "Topkontor ERP " & New String(fvi_NT.FileVersion.ToCharArray) & "|" & Version
                     HeadVersion_TK = fvi_NT.FileMajorPart
                     BuildVersion_TK = CInt(Version)
                 Else
-                    Version_BpLong = "Topkontor ERP 0|0"
+                    Version_TK = "Topkontor ERP 0|0"
                     HeadVersion_TK = 0
                     BuildVersion_TK = 0
                 End If
             Else
-                Version_BpLong = "Topkontor ERP 0|0"
+                Version_TK = "Topkontor ERP 0|0"
                 BuildVersion_TK = 0
             End If
         End If
@@ -365,11 +365,11 @@ Module bpnextklein
                 End If
             Else
                 BPProgrammversion = "Topkontor ERP"
-                BPVersion_Registry = Version_BpLong
+                BPVersion_Registry = Version_TK
             End If
         Else
             BPProgrammversion = "Topkontor ERP"
-            BPVersion_Registry = Version_BpLong
+            BPVersion_Registry = Version_TK
         End If
     End Function
 
