@@ -265,9 +265,7 @@ Partial Module mdlAllgemein
         If Left(zahlenstring, 1) = DezimaltrennerZeichenGueltig Then zahlenstring = "0" & zahlenstring
         If zahlenstring = "" Then zahlenstring = "0"
         ' Text that is still not numeric throws here, and the exception reaches the caller.
-        Dim wert As Double = CType(zahlenstring, Double)
-
-        Return wert
+        Return CType(zahlenstring, Double)
 
     End Function
     Public Function Dezimaltrennerzeichen_setzen_String(str As String) As String
@@ -401,7 +399,7 @@ Partial Module mdlAllgemein
 
         Atomzeit = Nothing
 
-        Dim TimeServer As New System.Net.NetworkInformation.Ping
+        Dim Pinger As New System.Net.NetworkInformation.Ping
 
 
         Try
@@ -486,7 +484,7 @@ Zweiter_Versuch:
         Try
             ' Only a failed ping ends the fallback with MinValue. An exception during the ping
             ' still lets the connection attempt go ahead.
-            If TimeServer.Send(sTimeServer, 100).Status = System.Net.NetworkInformation.IPStatus.Success Then
+            If Pinger.Send(sTimeServer, 100).Status = System.Net.NetworkInformation.IPStatus.Success Then
 
             Else
                 Return DateTime.MinValue
@@ -549,9 +547,7 @@ Zweiter_Versuch:
     Public Function StringEnthaeltUngültigeZeichenFuerEinenDateiname(input As String) As Boolean
 
         Dim invalid As Char() = Path.GetInvalidFileNameChars()
-        Dim vorhanden As Boolean = input.IndexOfAny(invalid) >= 0
-
-        Return vorhanden
+        Return input.IndexOfAny(invalid) >= 0
 
     End Function
 
@@ -713,7 +709,7 @@ Zweiter_Versuch:
             proc.Dispose()
 
         Catch e As SystemException
-            Console.WriteLine("Could not start process " & ProcessPath & "  " & e.Message.ToString())
+            Console.WriteLine("Could not start process " & ProcessPath & "  " & e.Message)
         End Try
 
     End Sub
@@ -722,15 +718,13 @@ Zweiter_Versuch:
     Public Function SekundenInZeit(ByVal nSeks As Long) As String
         Dim nMins As Long
         Dim nStds As Long
-        Dim retVal As String
 
         ' Hours do not wrap at 24: 90061 s gives "25:01:01".
         nStds = nSeks \ 3600
         nSeks = nSeks Mod 3600
         nMins = nSeks \ 60
         nSeks = nSeks Mod 60
-        retVal = Format(nStds, "00") & ":" & Format(nMins, "00") & ":" & Format(nSeks, "00")
-        Return retVal
+        Return Format(nStds, "00") & ":" & Format(nMins, "00") & ":" & Format(nSeks, "00")
     End Function
     ''' <summary>
     ''' Wandelt Sekunden in eine formatierte Uhrzeit
@@ -761,8 +755,7 @@ Zweiter_Versuch:
     Public Function ZeitInSekunden(Uhrzeit As String) As Integer
 
         ' "01:02:03" gives 3723. A bare "2" is read as two days and gives 172800.
-        Dim x As TimeSpan = TimeSpan.Parse(Uhrzeit)
-        Return x.TotalSeconds
+        Return TimeSpan.Parse(Uhrzeit).TotalSeconds
 
     End Function
     Public Function Restzeitberechnung(Startzeit_Aktueller_Vorgang As Date, Gesamtanzahl As Long, Anzahl_bereits_abgearbeitet As Long) As String
@@ -774,8 +767,8 @@ Zweiter_Versuch:
 
         ' Average seconds per item times the items left. 100 s for 20 of 100 items gives 5 s per
         ' item, 400 s remaining, "00:06:40". Results over 24 h wrap because of "HH".
-        Dim zaehler As Double = DateDiff(DateInterval.Second, Startzeit_Aktueller_Vorgang, Now) / Anzahl_bereits_abgearbeitet
-        Return SekundenInZeit2(CInt((Gesamtanzahl - Anzahl_bereits_abgearbeitet) * zaehler), "HH:mm:ss")
+        Dim SekundenProEintrag As Double = DateDiff(DateInterval.Second, Startzeit_Aktueller_Vorgang, Now) / Anzahl_bereits_abgearbeitet
+        Return SekundenInZeit2(CInt((Gesamtanzahl - Anzahl_bereits_abgearbeitet) * SekundenProEintrag), "HH:mm:ss")
 
     End Function
 
@@ -843,7 +836,7 @@ Zweiter_Versuch:
 
         ' CurrentCulture is the regional format setting, not the language of the Windows user
         ' interface.
-        If CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToString.ToLower <> "de" Then
+        If CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower <> "de" Then
             Return False
         Else
             Return True
@@ -1329,10 +1322,10 @@ Zweiter_Versuch:
                     Continue For
                 End If
 
-                Dim SMTPp As MailAddress
+                Dim Empfaenger As MailAddress
 
                 Try
-                    SMTPp = New MailAddress(_to)
+                    Empfaenger = New MailAddress(_to)
                 Catch ex As Exception
                     ' A malformed address that contains "@" ends the whole call. Recipients before
                     ' it have already been sent their mail and recipients after it are skipped.
@@ -1341,7 +1334,7 @@ Zweiter_Versuch:
 
                 ' Each valid recipient gets its own message, and each message carries the full Bcc
                 ' list. Three To addresses and two Bcc entries therefore send six Bcc copies.
-                Dim mailMessage As New MailMessage(email, SMTPp)
+                Dim mailMessage As New MailMessage(email, Empfaenger)
 
                 With mailMessage
                     .IsBodyHtml = False
@@ -1385,7 +1378,7 @@ Zweiter_Versuch:
                     Dim EM As String
                     EM = ex.Message
                     If IsNothing(ex.InnerException) = False Then
-                        EM &= vbCrLf & ex.InnerException.Message.ToString
+                        EM &= vbCrLf & ex.InnerException.Message
                     End If
 
                     If InStr(EM, "auth") > 0 Or InStr(EM.ToUpper, "OBJEKTINSTANZ") > 0 Then
@@ -1540,9 +1533,9 @@ Zweiter_Versuch:
             If Bitmap1.Size = Bitmap2.Size Then
                 Dim ImageConverterX As New ImageConverter
                 Dim BitArray1(0) As Byte
-                BitArray1 = ImageConverterX.ConvertTo(CType((New Bitmap(CType(Bitmap1, Image))), System.Drawing.Bitmap), BitArray1.GetType)
+                BitArray1 = ImageConverterX.ConvertTo(New Bitmap(Bitmap1), BitArray1.GetType)
                 Dim BitArray2(0) As Byte
-                BitArray2 = ImageConverterX.ConvertTo(CType((New Bitmap(CType(Bitmap2, Image))), System.Drawing.Bitmap), BitArray2.GetType)
+                BitArray2 = ImageConverterX.ConvertTo(New Bitmap(Bitmap2), BitArray2.GetType)
                 ' The two encoded byte streams are compared through their SHA-256 hashes, not
                 ' pixel by pixel.
                 Dim sha As New SHA256Managed()
@@ -2165,10 +2158,8 @@ Fehler:
     ''' <param name="Trennzeichen">Wenn das Trennzeichen angegeben ist, fügt die Funktion alle XX Elemente das Trennzeichen ein</param>
     ''' <param name="TrennerPosition">alle Trennzeichenposition Zeichen</param>
     ''' <returns></returns>
-    Public Function RandomNumberGenerator(length As Integer, Optional Trennzeichen As String = "", Optional TrennerPosition As Integer = 0) As String
+    Public Function RandomString(length As Integer, Optional Trennzeichen As String = "", Optional TrennerPosition As Integer = 0) As String
 
-        ' The full type name is needed because this module function has the same name as the
-        ' cryptography class.
         Dim rngCsp As System.Security.Cryptography.RandomNumberGenerator = System.Security.Cryptography.RandomNumberGenerator.Create()
         Dim _data As String = ""
         Dim allowedChars As String = "abcdefghijklmnopqrstuvwxyzABCEDFGHIJKLMNOPQRSTUVWXYZ1234567890"
@@ -2176,7 +2167,7 @@ Fehler:
             Dim randomNumber As Byte() = New Byte(0) {}
             rngCsp.GetBytes(randomNumber)
             Dim rand As New System.Random(CType(randomNumber(0), Integer))
-            _data = _data & allowedChars(CInt(rand.Next(0, 61)))
+            _data = _data & allowedChars(rand.Next(0, 61))
 
             ' A separator follows every TrennerPosition characters but never the last one. Length
             ' 8, position 4 and "-" give "abcd-efgh".
@@ -2186,7 +2177,7 @@ Fehler:
 
         Next
 
-        Return CStr(_data)
+        Return _data
 
     End Function
     ''' <summary>
@@ -2360,8 +2351,8 @@ Fehler:
         Dim einzeln() As String = Nothing
         Dim z As Integer
 
-        Dim htFileCache As New Hashtable(StringComparer.CurrentCulture)
-        htFileCache.Clear()
+        Dim htErgebnis As New Hashtable(StringComparer.CurrentCulture)
+        htErgebnis.Clear()
 
         For z = 0 To (zeilen.Length - 1)
 
@@ -2380,9 +2371,9 @@ Fehler:
                 If INvers = False Then
                     ' A line without a separator fails on the second field and is logged and
                     ' skipped. A duplicate key fails on Add, and the first value is kept.
-                    htFileCache.Add(einzeln(0), einzeln(1))
+                    htErgebnis.Add(einzeln(0), einzeln(1))
                 Else
-                    htFileCache.Add(einzeln(1), einzeln(0))
+                    htErgebnis.Add(einzeln(1), einzeln(0))
                 End If
 
             Catch ex As Exception
@@ -2395,7 +2386,7 @@ Fehler:
         Next
 
 
-        Return htFileCache
+        Return htErgebnis
     End Function
 
 #Region "HTML to Text"
@@ -2654,13 +2645,13 @@ Fehler:
         Dim image As Image = System.Drawing.Bitmap.FromFile(Quelldatei, True)
 
         Dim hfactor As Double = Maxhöhe / image.Height
-        Dim hfactor2 As Double = MaxBreite / image.Width
+        Dim bfactor As Double = MaxBreite / image.Width
 
         Dim factor As Double
         ' The smaller of the two ratios is used so that both limits hold. Example: 1200x800 into
         ' 600x600 gives ratios 0.75 and 0.5, so factor 0.5 and a 600x400 result.
-        If hfactor > hfactor2 Then
-            factor = hfactor2
+        If hfactor > bfactor Then
+            factor = bfactor
         Else
             factor = hfactor
         End If
@@ -2864,7 +2855,7 @@ Aufraeumen:
         End Try
         Dim myImage As Image = Nothing
         Try
-            myImage = Image.FromStream(CType(fs, Stream))
+            myImage = Image.FromStream(fs)
             filesize = CInt(fs.Length)
             Bildbreite = myImage.Width
             Bildhöhe = myImage.Height
@@ -3071,25 +3062,25 @@ Aufraeumen:
         '16.0 = 2016
         Dim _Path As String = "SOFTWARE\Microsoft\Office\16.0\Access Connectivity Engine\Engines\ACE"
 
-        Dim NewVar As Microsoft.Win32.RegistryKey
+        Dim AceSchluessel As Microsoft.Win32.RegistryKey
 
         Try
-            NewVar = My.Computer.Registry.LocalMachine.OpenSubKey(_Path)
+            AceSchluessel = My.Computer.Registry.LocalMachine.OpenSubKey(_Path)
         Catch ex As Exception
-            NewVar = Nothing
+            AceSchluessel = Nothing
         End Try
 
-        If IsNothing(NewVar) Then
+        If IsNothing(AceSchluessel) Then
 
             ' The Wow6432Node path is where the 32-bit registry view of a 64-bit Windows keeps the
             ' key. Only version 16.0 is checked.
             _Path = "SOFTWARE\Wow6432Node\Microsoft\Office\16.0\Access Connectivity Engine\Engines\ACE"
             Try
-                NewVar = My.Computer.Registry.LocalMachine.OpenSubKey(_Path)
+                AceSchluessel = My.Computer.Registry.LocalMachine.OpenSubKey(_Path)
             Catch ex As Exception
-                NewVar = Nothing
+                AceSchluessel = Nothing
             End Try
-            If IsNothing(NewVar) Then
+            If IsNothing(AceSchluessel) Then
                 Return False
             End If
 
@@ -3171,8 +3162,8 @@ Aufraeumen:
 
         ' Only "," separates entries. Blank entries are skipped, and entries that are not numbers
         ' are logged and skipped, so " 1, 2,,x,2" gives {1, 2}.
-        Dim DasBereinigt() As String = Stringwert.Split(CChar(","))
-        For Each Eintrag As String In DasBereinigt
+        Dim Eintraege() As String = Stringwert.Split(CChar(","))
+        For Each Eintrag As String In Eintraege
 
             If Eintrag.Trim = "" Then Continue For
             Eintrag = Eintrag.Trim
@@ -3245,20 +3236,20 @@ Aufraeumen:
 
         For i As Integer = 0 To dgv.Columns.Count - 1
 
-            Dim sideparts() As String = Nothing
+            Dim Spaltenteile() As String = Nothing
             Try
-                sideparts = parts(i).Split(CType("/", Char))
+                Spaltenteile = parts(i).Split(CType("/", Char))
             Catch ex As Exception
             End Try
 
             Try
                 ' Unknown column names and malformed entries are skipped through the empty Catch
                 ' blocks.
-                dgv.Columns(sideparts(0)).DisplayIndex = CInt(sideparts(1))
+                dgv.Columns(Spaltenteile(0)).DisplayIndex = CInt(Spaltenteile(1))
             Catch ex As Exception
             End Try
             Try
-                dgv.Columns(sideparts(0)).Width = CInt(sideparts(2))
+                dgv.Columns(Spaltenteile(0)).Width = CInt(Spaltenteile(2))
             Catch ex As Exception
             End Try
         Next
@@ -3285,24 +3276,24 @@ Aufraeumen:
 
         For i As Integer = 0 To dgv.Columns.Count - 1
 
-            Dim sideparts() As String = Nothing
+            Dim Spaltenteile() As String = Nothing
             Try
                 ' Entries are matched by column position, so the layout string must come from a
                 ' grid with the same column order.
-                sideparts = parts(i).Split(CType("/", Char))
+                Spaltenteile = parts(i).Split(CType("/", Char))
             Catch ex As Exception
             End Try
 
             Try
-                If IsNothing(sideparts) = False Then
-                    dgv.Columns(i).DisplayIndex = CInt(sideparts(0))
+                If IsNothing(Spaltenteile) = False Then
+                    dgv.Columns(i).DisplayIndex = CInt(Spaltenteile(0))
                 End If
             Catch ex As Exception
             End Try
 
             Try
-                If IsNothing(sideparts) = False Then
-                    dgv.Columns(i).Width = CInt(sideparts(1))
+                If IsNothing(Spaltenteile) = False Then
+                    dgv.Columns(i).Width = CInt(Spaltenteile(1))
                 End If
             Catch ex As Exception
             End Try
@@ -3456,7 +3447,7 @@ Aufraeumen:
                 Else
                     ' When a name shrinks to a single "-", it is replaced by "zukurz" plus 10
                     ' random characters. That name has no trailing "-", so the loop ends.
-                    Dateiname = "zukurz" & RandomNumberGenerator(10)
+                    Dateiname = "zukurz" & RandomString(10)
                 End If
             End While
         End If
@@ -3465,7 +3456,7 @@ Aufraeumen:
         Return Dateiname
 
     End Function
-    Private b() As String
+    Private Bloecke() As String
     ''' <summary>
     ''' Teilt einen String in Blöcke von je einer bestimmten Anzahl von Zeichen auf
     ''' </summary>
@@ -3481,26 +3472,26 @@ Aufraeumen:
         If LenText > NumChars Then
             ' Example: "abcdefg" with 3 gives "abc", "def" and "g". The upper bound is (7-1)\3 =
             ' 2.
-            ReDim Preserve b((LenText - 1) \ NumChars)
+            ReDim Preserve Bloecke((LenText - 1) \ NumChars)
 
             Dim Pos As Integer
             Dim Count As Integer
 
             Count = 0
             For Pos = 1 To LenText Step NumChars
-                b(Count) = Mid$(Text, Pos, NumChars)
+                Bloecke(Count) = Mid$(Text, Pos, NumChars)
                 Count = Count + 1
             Next Pos
 
         ElseIf LenText > 0 Then
-            ReDim b(0)
-            b(0) = Text
+            ReDim Bloecke(0)
+            Bloecke(0) = Text
         Else
             ' Empty text gives a one-element array holding "".
-            b = Split(Nothing)
+            Bloecke = Split(Nothing)
         End If
 
-        Return b
+        Return Bloecke
 
     End Function
     ''' <summary>
@@ -3557,7 +3548,7 @@ Aufraeumen:
         End Try
 
         ' Each byte becomes two upper-case hex digits, so {10, 27} gives "0A1B".
-        Return CStr(value.ToString)
+        Return value.ToString
 
     End Function
 
