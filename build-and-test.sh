@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds the program, the stand-ins and the tests, installs the stand-ins in the tests' folder and
-# runs all tests under Xvfb. Ends with a line "N passed, N failed"; exits 1 when a test fails.
+# runs all tests under Xvfb. Ends with a line "Tests: N passed, N failed, N skipped"; exits 1 when a test fails.
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build tests/Tests.vbproj -nologo -v q -clp:ErrorsOnly
